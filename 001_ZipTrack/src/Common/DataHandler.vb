@@ -1,11 +1,5 @@
 Namespace Common
     ''' <summary>
-    ''' ByRef lets a handler replace the args object; the caller then reads Data and Cancel from the
-    ''' replacement.
-    ''' </summary>
-    Public Delegate Sub DataRequestEventHandler(ByRef e As DataRequestEventArgs)
-
-    ''' <summary>
     ''' Runs no SQL itself. Each request is raised as an event, and the host fills Data or sets
     ''' Cancel. With no handler attached, Data stays Nothing.
     ''' </summary>

@@ -230,7 +230,7 @@ Namespace Managers
       Try
         Dim dt As DataTable
         Dim sql As New StringBuilder
-        sql.Append("DELETE * FROM [Archives] WHERE ")
+        sql.Append("DELETE FROM [Archives] WHERE ")
         sql.Append(" [ArchiveID]=" + ArchiveID.ToString)
         dt = DataHandler.GetDataTable(sql.ToString)
       Catch ex As Exception
@@ -246,9 +246,9 @@ Namespace Managers
 
       Dim dt As DataTable
       Dim sql As New StringBuilder
-      sql.Append("DELETE * FROM [Archives] WHERE ")
+      sql.Append("DELETE FROM [Archives] WHERE ")
       sql.Append(WhereSQL)
-      dt = DataHandler.GetDataTable(sql.ToString)
+      DataHandler.Update(sql.ToString)
     End Sub
 
 #End Region
@@ -331,10 +331,10 @@ Namespace Managers
 
       Dim sql As New Text.StringBuilder
       sql.Append("SELECT * FROM [Archives]")
-      sql.Append(" WHERE [DateStamp]>=#")
-      sql.Append(StartDate.ToString + "#")
-      sql.Append(" AND [DateStamp]<=#")
-      sql.Append(EndDate.ToString + "#")
+      sql.Append(" WHERE [DateStamp]>='")
+      sql.Append(StartDate.ToString + "'")
+      sql.Append(" AND [DateStamp]<='")
+      sql.Append(EndDate.ToString + "'")
       Dim dt As DataTable = DataHandler.GetDataTable(sql.ToString)
       Return dt.Rows.Count
 

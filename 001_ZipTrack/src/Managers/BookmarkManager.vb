@@ -258,7 +258,7 @@ Namespace Managers
 				
 				Dim sbSQL As New StringBuilder
 				
-				sbSQL.Append("DELETE * FROM [Bookmarks] WHERE ")
+				sbSQL.Append("DELETE FROM [Bookmarks] WHERE ")
 				sbSQL.Append(" [BookmarkID]=" & BookmarkID.ToString)
 				
 				DataHandler.GetDataTable(sbSQL.ToString)
@@ -273,10 +273,10 @@ Namespace Managers
 
 			Dim sbSQL As New StringBuilder
 				
-			sbSQL.Append("DELETE * FROM [Bookmarks] WHERE ")
+			sbSQL.Append("DELETE FROM [Bookmarks] WHERE ")
 			sbSQL.Append(WhereSQL)
 				
-			DataHandler.GetDataTable(sbSQL.ToString)
+			DataHandler.Update(sbSQL.ToString)
 
 		End Sub
 
@@ -301,10 +301,10 @@ Namespace Managers
 				
 			sbSQL.Append("SELECT * FROM [Bookmarks]")
 
-			sbSQL.Append(" WHERE [DateStamp]>=#")
-			sbSQL.Append(StartDate.ToString & "#")
-			sbSQL.Append(" AND [DateStamp]<=#")
-			sbSQL.Append(EndDate.ToString & "#")
+			sbSQL.Append(" WHERE [DateStamp]>='")
+			sbSQL.Append(StartDate.ToString & "'")
+			sbSQL.Append(" AND [DateStamp]<='")
+			sbSQL.Append(EndDate.ToString & "'")
 
 			Dim dt As DataTable = DataHandler.GetDataTable(sbSQL.ToString)
 			Return dt.Rows.Count

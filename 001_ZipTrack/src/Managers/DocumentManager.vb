@@ -260,7 +260,7 @@ Public NotInheritable Class DocumentManager
 		Try
 			Dim sql As New System.Text.StringBuilder
 		
-			sql.Append("DELETE * FROM [Documents] WHERE ")
+			sql.Append("DELETE FROM [Documents] WHERE ")
 			sql.Append(" [DocumentID]=" & DocumentID.ToString)
 			
 			Common.DataHandler.GetDataTable(sql.ToString)
@@ -273,10 +273,10 @@ Public NotInheritable Class DocumentManager
 		
 		Dim sql As New System.Text.StringBuilder
 		
-		sql.Append("DELETE * FROM [Documents] WHERE ")
+		sql.Append("DELETE FROM [Documents] WHERE ")
 		sql.Append(WhereSQL)
 		
-		Common.DataHandler.GetDataTable(sql.ToString)
+		Common.DataHandler.Update(sql.ToString)
 	End Sub
 	
 	Public Shared Function Count() As Integer

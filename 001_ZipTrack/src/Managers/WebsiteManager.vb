@@ -261,7 +261,7 @@ Namespace Managers
         Public Shared Sub Delete(ByVal WebsiteID As Int32)
             Try
                 Dim sql As New StringBuilder
-                sql.Append("DELETE * FROM [Websites] WHERE ")
+                sql.Append("DELETE FROM [Websites] WHERE ")
                 sql.Append(" [WebsiteID]=" + WebsiteID.ToString)
                 ZipTrack.Common.DataHandler.GetDataTable(sql.ToString)
             Catch ex As Exception
@@ -272,9 +272,9 @@ Namespace Managers
         <DataObjectMethod(DataObjectMethodType.Delete, False)> _
         Public Shared Sub DeleteWhere(ByVal WhereSQL As String)
             Dim sql As New StringBuilder
-            sql.Append("DELETE * FROM [Websites] WHERE ")
+            sql.Append("DELETE FROM [Websites] WHERE ")
             sql.Append(WhereSQL)
-            ZipTrack.Common.DataHandler.GetDataTable(sql.ToString)
+            ZipTrack.Common.DataHandler.Update(sql.ToString)
         End Sub
 
         <DataObjectMethod(DataObjectMethodType.Select, False)> _

@@ -253,7 +253,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>  _
 Public Class ArchiveRowChangeEvent
-    Inherits EventArgs
+    Inherits System.EventArgs
 
     Private eventRow As ArchiveRow
 
@@ -282,7 +282,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>  _
 Public Class BookmarkRowChangeEvent
-    Inherits EventArgs
+    Inherits System.EventArgs
 
     Private eventRow As BookmarkRow
 
@@ -311,7 +311,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>  _
 Public Class DocumentRowChangeEvent
-    Inherits EventArgs
+    Inherits System.EventArgs
 
     Private eventRow As DocumentRow
 
@@ -340,7 +340,7 @@ End Class
 
 <System.Diagnostics.DebuggerStepThrough()>  _
 Public Class WebsiteRowChangeEvent
-    Inherits EventArgs
+    Inherits System.EventArgs
 
     Private eventRow As WebsiteRow
 

@@ -57,13 +57,13 @@ Class Cache
   ''' </summary>
   Public Shared Sub Invalidate(ByVal view As Domains)
     Select Case view
-      Case Domains.Archive
+      Case Domains.Archives
         _Archives = Nothing
-      Case Domains.Bookmark
+      Case Domains.Bookmarks
         _Bookmarks = Nothing
-      Case Domains.Document
+      Case Domains.Documents
         _Documents = Nothing
-      Case Domains.Website
+      Case Domains.Websites
         _Websites = Nothing
     End Select
 

@@ -18,6 +18,7 @@ Namespace Servers
 			Application.DoEvents()
 			' With User Instance and AttachDBFilename, |DataDirectory| is resolved from the
 			' AppDomain DataDirectory setting, and dbArchive.mdf is attached from there.
+			AppDomain.CurrentDomain.SetData("DataDirectory", modStrings.DataDirectory)
 			_ConnectionString = "data source=.\SQLEXPRESS;Integrated Security=SSPI;AttachDBFilename=|DataDirectory|dbArchive.mdf;User Instance=true"
 			_Factory = DbSingletonFactorySql.Instance
 		End Sub

@@ -68,7 +68,7 @@ Public Class BookmarkGrid
 
     Public Sub Databind(ByVal e As ZipTrack.Common.EventArgs)
         ' Events from any other domain are ignored.
-        If (e.Domain = ZipTrack.Common.Domains.Archive) Then
+        If (e.Domain = ZipTrack.Common.Domains.Archives) Then
             Dim Archive As ZipTrack.EventArgs.ArchiveEventArgs
             Archive = TryCast(e, ZipTrack.EventArgs.ArchiveEventArgs)
 

@@ -92,7 +92,7 @@ Public Class DocumentGrid
 
     Public Sub Databind(ByVal e As [Common].EventArgs)
         ' Only archive-domain events change the filter. All others are ignored.
-        If Not e.Domain = [Common].Domains.Archive Then
+        If Not e.Domain = [Common].Domains.Archives Then
             Exit Sub
         End If
 

@@ -197,7 +197,7 @@ Partial Public Class GroupListViewControl
         End If
     End Sub
 
-    Protected Overrides Sub OnResize(ByVal e As EventArgs)
+    Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
         MyBase.OnResize(e)
         ' Rows and header are drawn across the full client width, so the whole control is
         ' repainted after a size change.

@@ -72,7 +72,7 @@ Friend Class DocumentsControl
         RaiseEvent ContentChanged(Me, New ContentEventArgs(String.Empty, False))
 
         Select Case CType(e.Document.ContentTypeID, ContentType)
-            Case ContentType.Text, ContentType.XML
+            Case ContentType.ASCIIFile, ContentType.SourceCode
                 ' Every pick overwrites the same file; the document's extension is kept so the
                 ' editor can choose highlighting from the file name.
                 Dim strTempFileName As String = "content" & Path.GetExtension(e.Document.Name)
@@ -98,7 +98,7 @@ Friend Class DocumentsControl
                 RaiseEvent ContentChanged(Me, New ContentEventArgs(content, True))
 
             ' OLE documents leave the editor and comment box showing the previous document.
-            Case ContentType.OLE
+            Case ContentType.BinaryFile
         End Select
 
         TabStrip1.SelectedItem = tabContent

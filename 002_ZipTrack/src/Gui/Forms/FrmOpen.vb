@@ -72,7 +72,7 @@ Public Class FrmOpen
 
     End Sub
 
-    Private Sub btnAccept_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAccept.Click
+    Private Sub btnAccept_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAccept.Click
 
         ' Process selected folder for archives
         Scan()
