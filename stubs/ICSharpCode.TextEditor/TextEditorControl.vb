@@ -72,7 +72,6 @@ Public Class TextArea
         Multiline = True
         WordWrap = False
         ScrollBars = ScrollBars.Both
-        Font = New Drawing.Font(Drawing.FontFamily.GenericMonospace, 9.0!)
         ClipboardHandler = New TextAreaClipboardHandler(Me)
     End Sub
 End Class

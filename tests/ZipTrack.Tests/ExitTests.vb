@@ -1,0 +1,11 @@
+Public Class ExitTests
+
+    <Fact>
+    Public Sub G16_FileExitClosesTheProgram()
+        Dim main As FrmMain = TestHost.Main()
+        Post(Sub() main.miExit.PerformClick())
+        Assert.True(TestHost.Exit_(), "Program.Main did not return")
+        Assert.True(main.IsDisposed)
+    End Sub
+
+End Class
