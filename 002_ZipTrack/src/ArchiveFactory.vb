@@ -10,7 +10,7 @@ Friend NotInheritable Class ArchiveFactory
   ''' Returns True when the user cancels the dialog, and nothing is inserted in that case.
   ''' </summary>
   Friend Shared Function Create(ByVal e As EventArgs.WebsiteEventArgs) As Boolean
-    Dim WebsiteID As Integer = e.Website.WebsiteID
+    Dim WebsiteID As Integer = If(e.Website Is Nothing, 0, e.Website.WebsiteID)
     Dim ArchivePath As String = String.Empty
 
     If (WebsiteID <= 0) Then

@@ -208,11 +208,11 @@ Public Class FrmMain
 
     Private Sub OpenDocument(ByVal sender As Object, ByVal e As EventArgs.DocumentEventArgs)
 
-        ' Open the specified document in the data grid.
-        DocumentControl1.Databind(e)
-
         ' Assign document's archive bookmarks to the bookmark control.
         SelectedArchiveChanged(sender, New EventArgs.ArchiveEventArgs(e.Document.ArchiveID))
+
+        ' Open the specified document in the data grid.
+        DocumentControl1.Databind(e)
 
     End Sub
 
@@ -289,15 +289,15 @@ Public Class FrmMain
     End Sub
 
     Private Sub miDocuments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miDocuments.Click
-        TabControl1.SelectItem(TabControl1.TabPages(0))
-    End Sub
-
-    Private Sub miBookmarks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miBookmarks.Click
         TabControl1.SelectItem(TabControl1.TabPages(1))
     End Sub
 
-    Private Sub miIndex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miIndex.Click
+    Private Sub miBookmarks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miBookmarks.Click
+        TabControl1.SelectItem(TabControl1.TabPages(0))
+    End Sub
 
+    Private Sub miIndex_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miIndex.Click
+        Help.ShowHelp(Me, HelpFile)
     End Sub
 
 #End Region

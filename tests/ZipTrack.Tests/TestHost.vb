@@ -113,4 +113,71 @@ Friend Module TestHost
             End Sub)
     End Sub
 
+    Friend Function Documents() As Gui.Controls.DocumentsControl
+        Return Run(Function() Main().TabControl1.TabPages.SelectMany(Function(p) p.Controls.OfType(Of Gui.Controls.DocumentsControl)()).Single())
+    End Function
+
+    Friend Function Bookmarks() As Gui.Controls.BookmarksControl
+        Return Run(Function() Main().TabControl1.TabPages.SelectMany(Function(p) p.Controls.OfType(Of Gui.Controls.BookmarksControl)()).Single())
+    End Function
+
+    Friend Function DocumentGrid() As Gui.Components.DocumentGrid
+        Return Run(Function() Documents().SplitContainer2.Panel1.Controls.OfType(Of Gui.Components.DocumentGrid)().Single())
+    End Function
+
+    Friend Function BookmarkGrid() As Gui.Components.BookmarkGrid
+        Return Run(Function() Bookmarks().SplitContainer2.Panel1.Controls.OfType(Of Gui.Components.BookmarkGrid)().Single())
+    End Function
+
+    ''' <summary>
+    ''' Raises a control's input event as a key, mouse or drop does, through its protected On method.
+    ''' </summary>
+    Friend Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal e As System.EventArgs)
+        Dim method As MethodInfo = target.GetType().GetMethod(onMethod, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing)
+        method.Invoke(target, {e})
+    End Sub
+
+    ''' <summary>
+    ''' Writes a zip of (name, text, comment) entries; a name ending in / is a folder entry.
+    ''' </summary>
+    Friend Function MakeZip(ByVal name As String, ParamArray entries As String()()) As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ziptrack-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim file As String = Path.Combine(folder, name & ".zip")
+        Using zip As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(IO.File.Create(file))
+            zip.SetComment("archive comment")
+            For Each entry As String() In entries
+                zip.PutNextEntry(New ICSharpCode.SharpZipLib.Zip.ZipEntry(entry(0)) With {.Comment = entry(2), .DateTime = New Date(2020, 5, 6, 7, 8, 10)})
+                Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes(entry(1))
+                zip.Write(bytes, 0, bytes.Length)
+            Next
+        End Using
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Picks the website in the main window's combo, as a user does.
+    ''' </summary>
+    Friend Sub SelectWebsite(ByVal websiteID As Integer)
+        Run(Sub()
+                Dim combo As Gui.Components.ImageComboBox = Main().GroupSelect1.GroupCombo
+                combo.SelectedItem = combo.Items.OfType(Of Gui.Components.ComboBoxItem)().First(Function(i) i.PrimaryID = websiteID)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Stores an archive of the zip for the website, picks the website and then the archive.
+    ''' </summary>
+    Friend Function OpenArchive(ByVal websiteID As Integer, ByVal zipFile As String) As Business.Archive
+        Dim a As New Business.Archive With {.Name = Path.GetFileNameWithoutExtension(zipFile), .FileUrl = zipFile, .WebsiteID = websiteID, .Datestamp = Date.Now}
+        a.ArchiveID = Managers.ArchiveManager.Insert(a)
+        SelectWebsite(websiteID)
+        SelectArchive(a.ArchiveID)
+        Return a
+    End Function
+
+    Friend Sub SelectArchive(ByVal archiveID As Integer)
+        Run(Sub() Main().GroupSelect1.ListViewControl.Items.OfType(Of Gui.Components.GroupListViewItem)().Single(Function(i) i.PrimaryID = archiveID).Selected = True)
+    End Sub
+
 End Module

@@ -214,7 +214,7 @@ Public Class DocumentGrid
         For Each row As DataGridViewRow In Me.Rows
             ' Column 1 is the DocumentID column.
             If DocumentID = CType(row.Cells(1).Value, Integer) Then
-                Me.Rows(rowIndex).Selected = True
+                Me.CurrentCell = Me.Rows(rowIndex).Cells(ColumnIndexType.DocumentNameColumn)
                 Me.ChangeCurrentCell()
                 Exit For
             End If
