@@ -103,13 +103,16 @@ Friend Module TestHost
     End Function
 
     ''' <summary>
-    ''' Answers the open file dialog with a file, as a user picking it does.
+    ''' Answers the open file dialog with the title as a user does: types the file's path and clicks
+    ''' Open (the fields of Mono's FileDialog and of its form).
     ''' </summary>
-    Friend Sub AnswerFileDialog(ByVal dialog As OpenFileDialog, ByVal fileName As String)
-        Dim form As Form = WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = dialog.Title))
+    Friend Sub AnswerFileDialog(ByVal title As String, ByVal fileName As String)
+        Dim form As Form = WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = title))
         Run(Sub()
-                dialog.FileName = fileName
-                form.DialogResult = DialogResult.OK
+                Dim dialog As Object = form.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+                Dim field As Func(Of String, Control) = Function(name) CType(GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Control)
+                field("fileNameComboBox").Text = fileName
+                CType(field("openSaveButton"), Button).PerformClick()
             End Sub)
     End Sub
 
@@ -166,14 +169,32 @@ Friend Module TestHost
     End Sub
 
     ''' <summary>
-    ''' Stores an archive of the zip for the website, picks the website and then the archive.
+    ''' Stores an archive of the zip for the website, dated now.
     ''' </summary>
-    Friend Function OpenArchive(ByVal websiteID As Integer, ByVal zipFile As String) As Business.Archive
+    Friend Function StoreArchive(ByVal websiteID As Integer, ByVal zipFile As String) As Business.Archive
         Dim a As New Business.Archive With {.Name = Path.GetFileNameWithoutExtension(zipFile), .FileUrl = zipFile, .WebsiteID = websiteID, .Datestamp = Date.Now}
         a.ArchiveID = Managers.ArchiveManager.Insert(a)
-        SelectWebsite(websiteID)
-        SelectArchive(a.ArchiveID)
         Return a
+    End Function
+
+    ''' <summary>
+    ''' Picks the website and then the archive in the main window, as a user does.
+    ''' </summary>
+    Friend Sub OpenArchive(ByVal a As Business.Archive)
+        SelectWebsite(a.WebsiteID)
+        SelectArchive(a.ArchiveID)
+    End Sub
+
+    ''' <summary>
+    ''' The open form of a common dialog of this type (Mono's DialogForm keeps it in owner).
+    ''' </summary>
+    Friend Function WaitForDialog(Of T As CommonDialog)() As Form
+        Dim owner As FieldInfo = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic).GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso owner.DeclaringType.IsInstanceOfType(f) AndAlso TypeOf owner.GetValue(f) Is T))
+    End Function
+
+    Friend Function Rows(ByVal grid As DataGridView) As Integer
+        Return Run(Function() CType(grid.DataSource, DataTable).Rows.Count)
     End Function
 
     Friend Sub SelectArchive(ByVal archiveID As Integer)

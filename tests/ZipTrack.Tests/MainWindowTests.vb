@@ -1,0 +1,149 @@
+Imports System.IO
+Imports ZipTrack.Gui.Components
+Imports ZipTrack.Gui.Controls
+
+''' <summary>
+''' The main window's jobs on archives and documents. Each test files its archives under a website
+''' of its own, so that choosing it lists only them.
+''' </summary>
+Public Class MainWindowTests
+
+    Private Shared ReadOnly SourceText As String = "Public Class Form1" & vbCrLf & "    ' it's the main form" & vbCrLf & "End Class"
+
+    Private Shared Function SampleZip() As String
+        Return MakeZip("sample", {"Form1.vb", SourceText, "main form"}, {"docs/", "", ""}, {"docs/readme.txt", "read me", ""}, {"bin/app.dll", "MZ binary", "a dll"})
+    End Function
+
+    <Fact>
+    Public Sub G2_ChoosingAWebsiteListsItsArchivesInDateGroups()
+        Const WebsiteID As Integer = 2
+        Dim main As FrmMain = TestHost.Main()
+        For Each a As Tuple(Of String, Date) In {Tuple.Create("today", Date.Now), Tuple.Create("yesterday", Date.Now.AddDays(-1)), Tuple.Create("old", New Date(2001, 2, 3))}
+            Managers.ArchiveManager.Insert(New Business.Archive With {.Name = a.Item1, .Datestamp = a.Item2, .WebsiteID = WebsiteID})
+        Next
+
+        SelectWebsite(1)
+        Run(Sub()
+                Assert.Empty(main.GroupSelect1.ListViewControl.Items)
+                Assert.False(main.GroupSelect1.miNewBookmark.Enabled)
+                Assert.True(main.btnSearch.Enabled)
+            End Sub)
+
+        SelectWebsite(WebsiteID)
+        Run(Sub()
+                Dim items As List(Of GroupListViewItem) = main.GroupSelect1.ListViewControl.Items.OfType(Of GroupListViewItem)().ToList()
+                Assert.Equal({"old - " & New Date(2001, 2, 3).ToString("MM/dd/yyyy"), "yesterday - " & Date.Now.AddDays(-1).ToString("MM/dd/yyyy"), "today - " & Date.Now.ToString("MM/dd/yyyy")},
+                             items.Select(Function(i) i.Text))
+                Assert.Equal({"Older", "Yesterday", "Today"}, items.Select(Function(i) i.Group.Header))
+                Assert.True(main.btnSearch.Enabled)
+                Assert.True(main.GroupSelect1.miNewBookmark.Enabled)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub G3_NewArchiveIsStoredForTheChosenWebsite()
+        Const WebsiteID As Integer = 3
+        Dim main As FrmMain = TestHost.Main()
+        Dim zip As String = MakeZip("added", {"a.vb", "x", ""}, {"b.txt", "y", ""}, {"c.txt", "z", ""})
+        SelectWebsite(WebsiteID)
+
+        Dim started As IAsyncResult = Post(Sub() main.btnNew.PerformClick())
+        AnswerFileDialog("Browse file directory", zip)
+        Assert.Equal("A new archive record was added to the selected website.", AnswerMessage(DialogResult.OK))
+        Finish(started)
+
+        Dim a As Business.Archive = Managers.ArchiveManager.GetArchivesByWebsiteID(WebsiteID).Single()
+        Assert.Equal({CObj("added"), zip, 3, "archive comment"}, {CObj(a.Name), a.FileUrl, a.FileSize, a.Comment})
+        Assert.Equal(New FileInfo(zip).CreationTime.ToString(), a.Datestamp.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub G5_OpeningAnArchiveBuildsItsDocumentsAndShowsTheFirst()
+        Dim main As FrmMain = TestHost.Main()
+        Dim zip As String = SampleZip()
+        Dim a As Business.Archive = StoreArchive(6, zip)
+        Managers.BookmarkManager.Insert(New Business.Bookmark With {.ArchiveID = a.ArchiveID, .Name = "home", .WebUrl = "http://example.test/"})
+        OpenArchive(a)
+
+        Dim docs As List(Of Business.Document) = Managers.DocumentManager.GetDocumentsByArchiveID(a.ArchiveID)
+        Assert.Equal({"Form1.vb", "docs/readme.txt", "bin/app.dll"}, docs.Select(Function(d) d.Name))
+        Dim source As Business.Document = docs(0)
+        Dim entry As ICSharpCode.SharpZipLib.Zip.ZipEntry = New ICSharpCode.SharpZipLib.Zip.ZipFile(zip).GetEntry("Form1.vb")
+        Assert.Equal({CObj(ContentType.SourceCode), LanguageType.VBNet, SourceText.Length, CInt(entry.CompressedSize / entry.Size * 100), New Date(2020, 5, 6, 7, 8, 10), "main form", SourceText.Replace("'", "’")},
+                     {CObj(CType(source.ContentTypeID, ContentType)), CType(source.LanguageID, LanguageType), source.FileSize, source.Percentage, source.FileDate, source.Comment, source.Content})
+        Assert.Equal({CObj(ContentType.ASCIIFile), "read me"}, {CObj(CType(docs(1).ContentTypeID, ContentType)), docs(1).Content})
+        Assert.Equal({CObj(ContentType.BinaryFile), "Unreadable content type", "a dll"}, {CObj(CType(docs(2).ContentTypeID, ContentType)), docs(2).Content, docs(2).Comment})
+
+        Assert.Equal(3, Rows(DocumentGrid()))
+        Assert.Equal(1, Rows(BookmarkGrid()))
+        Run(Sub()
+                Assert.Equal(source.Content, Documents().CodeControl1.TextEditor1.Text)
+                Assert.Equal("main form", Documents().txtComment.Text)
+                Assert.True(main.btnCopy.Enabled)
+            End Sub)
+
+        ' Opening it again builds nothing more.
+        SelectWebsite(1)
+        OpenArchive(a)
+        Assert.Equal(3, Managers.DocumentManager.GetDocumentsByArchiveID(a.ArchiveID).Count)
+    End Sub
+
+    <Fact>
+    Public Sub G6_RowClickEnterAndDoubleClickShowThatDocument()
+        TestHost.Main()
+        OpenArchive(StoreArchive(7, SampleZip()))
+        Dim grid As DocumentGrid = DocumentGrid()
+        Dim viewer As ICSharpCode.TextEditor.TextEditorControl = Run(Function() Documents().CodeControl1.TextEditor1)
+        Run(Sub()
+                grid.CurrentCell = grid(2, 1)
+                Assert.Equal("read me", viewer.Text)
+                viewer.Text = ""
+                Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Assert.Equal("read me", viewer.Text)
+                ' Enter also moves the grid on to the next row, as it does for a user.
+                grid.CurrentCell = grid(2, 1)
+                viewer.Text = ""
+                Raise(grid, "OnDoubleClick", System.EventArgs.Empty)
+                Assert.Equal("read me", viewer.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub G7_CopyPutsTheSelectionOrTheWholeTextOnTheClipboard()
+        Dim main As FrmMain = TestHost.Main()
+        OpenArchive(StoreArchive(8, SampleZip()))
+        Dim area As TextBox = Run(Function() Documents().CodeControl1.TextEditor1.ActiveTextAreaControl.TextArea)
+        Run(Sub()
+                area.Select(7, 5)
+                main.miCopy.PerformClick()
+                Assert.Equal("Class", Clipboard.GetText())
+                area.Select(0, 0)
+                main.btnCopy.PerformClick()
+                Assert.Equal(area.Text, Clipboard.GetText())
+                main.miSelectAll.PerformClick()
+                Assert.Equal(area.Text, area.SelectedText)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub G9_DeleteKeyDeletesTheDocumentAfterYes()
+        TestHost.Main()
+        Dim a As Business.Archive = StoreArchive(10, SampleZip())
+        OpenArchive(a)
+        Dim grid As DocumentGrid = DocumentGrid()
+        Dim readme As Integer = Managers.DocumentManager.GetDocumentsByArchiveID(a.ArchiveID)(1).DocumentID
+
+        Run(Sub() grid.CurrentCell = grid(2, 1))
+        Dim started As IAsyncResult = Post(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)))
+        Assert.Equal("Are you sure you want to delete?", AnswerMessage(DialogResult.No))
+        Finish(started)
+        Assert.Equal(3, Rows(grid))
+
+        started = Post(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)))
+        AnswerMessage(DialogResult.Yes)
+        Finish(started)
+        Assert.DoesNotContain(readme, Managers.DocumentManager.GetDocumentsByArchiveID(a.ArchiveID).Select(Function(d) d.DocumentID))
+        Assert.Equal(2, Rows(grid))
+    End Sub
+
+End Class
