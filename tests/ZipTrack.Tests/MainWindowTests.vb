@@ -22,7 +22,7 @@ Public Class MainWindowTests
             Managers.ArchiveManager.Insert(New Business.Archive With {.Name = a.Item1, .Datestamp = a.Item2, .WebsiteID = WebsiteID})
         Next
 
-        SelectWebsite(1)
+        SelectWebsite(14)
         Run(Sub()
                 Assert.Empty(main.GroupSelect1.ListViewControl.Items)
                 Assert.False(main.GroupSelect1.miNewBookmark.Enabled)
@@ -83,7 +83,7 @@ Public Class MainWindowTests
             End Sub)
 
         ' Opening it again builds nothing more.
-        SelectWebsite(1)
+        SelectWebsite(15)
         OpenArchive(a)
         Assert.Equal(3, Managers.DocumentManager.GetDocumentsByArchiveID(a.ArchiveID).Count)
     End Sub
@@ -144,6 +144,43 @@ Public Class MainWindowTests
         Finish(started)
         Assert.DoesNotContain(readme, Managers.DocumentManager.GetDocumentsByArchiveID(a.ArchiveID).Select(Function(d) d.DocumentID))
         Assert.Equal(2, Rows(grid))
+    End Sub
+
+    <Fact>
+    Public Sub G8_PrintAndPreviewPageTheViewerText()
+        Dim main As FrmMain = TestHost.Main()
+        Dim lines As String = String.Join(vbCrLf, Enumerable.Range(1, 130).Select(Function(i) "line " & i))
+        OpenArchive(StoreArchive(9, MakeZip("print", {"long.txt", lines, ""})))
+        Dim document As Drawing.Printing.PrintDocument = Run(Function() Documents().CodeControl1.ThePrintDocument)
+        Dim pages As New List(Of Boolean)
+        Dim counter As Drawing.Printing.PrintPageEventHandler = Sub(sender, e) pages.Add(e.HasMorePages)
+        AddHandler document.PrintPage, counter
+        Try
+            Dim started As IAsyncResult = Post(Sub() main.miPrintPreview.PerformClick())
+            Dim preview As PrintPreviewDialog = WaitForForm(Of PrintPreviewDialog)()
+            WaitFor(Function() pages.Count > 0 AndAlso Not pages.Last())
+            Dim previewed As Integer = pages.Count
+            Assert.True(previewed >= 2, "one page for 130 lines")
+            Assert.All(pages.Take(previewed - 1), Sub(more) Assert.True(more))
+            Run(Sub() preview.Close())
+            Finish(started)
+
+            Dim pdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+            Dim printedBefore As Date = Date.Now
+            pages.Clear()
+            started = Post(Sub() main.miPrint.PerformClick())
+            ClickDialogButton(Of PrintDialog)("accept_button")
+            Finish(started)
+            Assert.Equal(previewed, pages.Count)
+            Dim pdf As String = WaitFor(Function() If(Directory.Exists(pdfFolder), Directory.GetFiles(pdfFolder, "*.pdf").FirstOrDefault(Function(f) File.GetLastWriteTime(f) >= printedBefore.AddSeconds(-1)), Nothing), False)
+            Dim pdfText As String = WaitFor(Function()
+                                                 Dim t As String = File.ReadAllText(pdf, Text.Encoding.GetEncoding(28591))
+                                                 Return If(t.TrimEnd().EndsWith("%%EOF"), t, Nothing)
+                                             End Function, False)
+            Assert.Equal(previewed, Text.RegularExpressions.Regex.Matches(pdfText, "/Type\s*/Page[^s]").Count)
+        Finally
+            RemoveHandler document.PrintPage, counter
+        End Try
     End Sub
 
 End Class

@@ -31,7 +31,7 @@ Friend Module TestHost
         m_Ui.SetApartmentState(ApartmentState.STA)
         m_Ui.Start()
         AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Exit_()
-        m_Main = WaitFor(Function() Application.OpenForms.OfType(Of FrmMain)().FirstOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated), False)
+        m_Main = WaitFor(Function() Application.OpenForms.OfType(Of FrmMain)().LastOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated), False)
         ' Load has run once both pages are in the tab control.
         WaitFor(Function() m_Main.TabControl1.TabPages.Count = 2)
         Return m_Main
@@ -74,18 +74,19 @@ Friend Module TestHost
     End Function
 
     Friend Sub Finish(ByVal started As IAsyncResult)
+        If Not started.AsyncWaitHandle.WaitOne(60000) Then Throw New TimeoutException("The dialog's action did not end")
         Main().EndInvoke(started)
     End Sub
 
     Friend Function WaitForForm(Of T As Form)() As T
-        Return WaitFor(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible))
+        Return WaitFor(Function() Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible))
     End Function
 
     ''' <summary>
     ''' The open message box's text; Mono's MessageBox form keeps it in msgbox_text.
     ''' </summary>
     Friend Function WaitForMessage() As Form
-        Return WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm"))
+        Return WaitFor(Function() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm"))
     End Function
 
     Friend Function MessageText(ByVal box As Form) As String
@@ -104,16 +105,19 @@ Friend Module TestHost
 
     ''' <summary>
     ''' Answers the open file dialog with the title as a user does: types the file's path and clicks
-    ''' Open (the fields of Mono's FileDialog and of its form).
+    ''' Open (the fields of Mono's FileDialog and of its form), again while the dialog is still
+    ''' settling and stays open.
     ''' </summary>
     Friend Sub AnswerFileDialog(ByVal title As String, ByVal fileName As String)
-        Dim form As Form = WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = title))
-        Run(Sub()
-                Dim dialog As Object = form.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
-                Dim field As Func(Of String, Control) = Function(name) CType(GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Control)
-                field("fileNameComboBox").Text = fileName
-                CType(field("openSaveButton"), Button).PerformClick()
-            End Sub)
+        Dim form As Form = WaitFor(Function() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.Text = title))
+        WaitFor(Function()
+                    If Not form.Visible Then Return True
+                    Dim dialog As Object = form.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+                    Dim field As Func(Of String, Control) = Function(name) CType(GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Control)
+                    field("fileNameComboBox").Text = fileName
+                    CType(field("openSaveButton"), Button).PerformClick()
+                    Return Not form.Visible
+                End Function)
     End Sub
 
     Friend Function Documents() As Gui.Controls.DocumentsControl
@@ -190,8 +194,19 @@ Friend Module TestHost
     ''' </summary>
     Friend Function WaitForDialog(Of T As CommonDialog)() As Form
         Dim owner As FieldInfo = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic).GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Return WaitFor(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso owner.DeclaringType.IsInstanceOfType(f) AndAlso TypeOf owner.GetValue(f) Is T))
+        Return WaitFor(Function() Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso owner.DeclaringType.IsInstanceOfType(f) AndAlso TypeOf owner.GetValue(f) Is T))
     End Function
+
+    ''' <summary>
+    ''' Clicks a button of the open common dialog of this type, by the name of Mono's field for it.
+    ''' </summary>
+    Friend Sub ClickDialogButton(Of T As CommonDialog)(ByVal buttonField As String)
+        Dim form As Form = WaitForDialog(Of T)()
+        Run(Sub()
+                Dim dialog As Object = form.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+                CType(GetType(T).GetField(buttonField, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Button).PerformClick()
+            End Sub)
+    End Sub
 
     Friend Function Rows(ByVal grid As DataGridView) As Integer
         Return Run(Function() CType(grid.DataSource, DataTable).Rows.Count)

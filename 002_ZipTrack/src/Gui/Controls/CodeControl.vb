@@ -179,12 +179,16 @@ Friend Class CodeControl
             ' Preview also raises PrintPage, so it needs its own fresh reader just like Print.
             myReader = New StringReader(strText)
             PrintPreviewDialog1.UseAntiAlias = True
+            ' Mono's preview leaves its own print controller on the document; Print needs the one
+            ' the document had.
+            Dim controller As System.Drawing.Printing.PrintController = ThePrintDocument.PrintController
             Dim PrintPreview1 As New PrintPreviewDialog
             With PrintPreview1
                 .Document = ThePrintDocument
                 .FormBorderStyle = Windows.Forms.FormBorderStyle.Fixed3D
                 .ShowDialog()
             End With
+            ThePrintDocument.PrintController = controller
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Print Preview", MessageBoxButtons.OK, MessageBoxIcon.Information)
