@@ -41,15 +41,20 @@ Public Class TextEditorControl
         File.WriteAllText(fileName, Text)
     End Sub
 
+    Private m_Undone As String = Nothing
+
     Public Sub Undo()
+        m_Undone = Text
         ActiveTextAreaControl.TextArea.Undo()
     End Sub
 
     ''' <summary>
-    ''' A text box keeps one undo step, and undoing it again restores the text.
+    ''' Takes back the last Undo, restoring the text it replaced.
     ''' </summary>
     Public Sub Redo()
-        ActiveTextAreaControl.TextArea.Undo()
+        If m_Undone Is Nothing Then Return
+        Text = m_Undone
+        m_Undone = Nothing
     End Sub
 End Class
 
