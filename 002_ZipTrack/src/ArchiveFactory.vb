@@ -57,6 +57,7 @@ Friend NotInheritable Class ArchiveFactory
           newArchive.ArchiveID = Managers.ArchiveManager.Insert(newArchive)
         End If
       End With
+      dig.Dispose()
 
       Return (True)
     Catch ex As Exception

@@ -226,6 +226,7 @@ Public Class FrmMain
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click, miOpen.Click
         Dim frm As New Gui.Forms.FrmOpen
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -269,6 +270,7 @@ Public Class FrmMain
     Private Sub btnAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAbout.Click, miAbout.Click
         Dim frm As New Gui.Forms.FrmAbout
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub miOurWebsite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miOurWebsite.Click

@@ -261,12 +261,14 @@ Public Class DataLayerTests
 
     <Fact>
     Public Sub D8_EachRequestIsRaisedAsItsEventAndTheHostAnswers()
+        ' Requests of this thread only: the window's grids ask for rows while they paint.
         Dim raised As New List(Of String)
-        Dim onUpdate As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) raised.Add("update")
-        Dim onInsert As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) raised.Add("insert")
-        Dim onDataset As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) raised.Add("dataset")
-        Dim onRow As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) raised.Add("row")
-        Dim onScalar As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) raised.Add("scalar")
+        Dim tester As Threading.Thread = Threading.Thread.CurrentThread
+        Dim onUpdate As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("update")
+        Dim onInsert As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("insert")
+        Dim onDataset As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("dataset")
+        Dim onRow As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("row")
+        Dim onScalar As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("scalar")
         AddHandler DataHandler.RequestUpdate, onUpdate
         AddHandler DataHandler.RequestInsert, onInsert
         AddHandler DataHandler.RequestDataset, onDataset

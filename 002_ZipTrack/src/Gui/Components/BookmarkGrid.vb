@@ -286,6 +286,7 @@ Public Class BookmarkGrid
             b.BookmarkID = Managers.BookmarkManager.Insert(b)
             Databind()
         End If
+        f.Dispose()
 
     End Sub
 
@@ -318,6 +319,7 @@ Public Class BookmarkGrid
             Databind()
 
         End If
+        f.Dispose()
     End Sub
     Public Sub Open()
         Dim h As Integer

@@ -189,6 +189,7 @@ Friend Class CodeControl
                 .ShowDialog()
             End With
             ThePrintDocument.PrintController = controller
+            PrintPreview1.Dispose()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Print Preview", MessageBoxButtons.OK, MessageBoxIcon.Information)
