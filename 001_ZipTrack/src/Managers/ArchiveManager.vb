@@ -244,7 +244,6 @@ Namespace Managers
       ByVal WhereSQL As String _
       )
 
-      Dim dt As DataTable
       Dim sql As New StringBuilder
       sql.Append("DELETE FROM [Archives] WHERE ")
       sql.Append(WhereSQL)

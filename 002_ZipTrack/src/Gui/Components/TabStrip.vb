@@ -69,16 +69,8 @@ Public Class TabStrip
         Return New Rectangle(x, 0, width, HeaderHeight - 1)
     End Function
 
-    Public Function HitTest(ByVal pt As Point) As HitTestResult
-        For i As Integer = 0 To m_Items.Count - 1
-            If GetHeaderBounds(i).Contains(pt) Then Return HitTestResult.TabItem
-        Next
-        Return HitTestResult.None
-    End Function
-
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         MyBase.OnMouseDown(e)
-        If HitTest(e.Location) <> HitTestResult.TabItem Then Return
         For i As Integer = 0 To m_Items.Count - 1
             If GetHeaderBounds(i).Contains(e.Location) Then SelectedItem = m_Items(i)
         Next
