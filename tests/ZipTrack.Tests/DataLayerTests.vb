@@ -153,10 +153,10 @@ Public Class DataLayerTests
 
     <Fact>
     Public Sub D4_CountAndCountByDateCountRowsDatedInTheRange()
+        Dim websites As Integer = WebsiteManager.Count()
         Dim site As Website = NewWebsite()
         Dim archives As Integer = ArchiveManager.Count()
         Dim bookmarks As Integer = BookmarkManager.Count()
-        Dim websites As Integer = WebsiteManager.Count()
         Dim documents As Integer = DocumentManager.Count()
         ' Two dates whose text orders the other way round (12/... before 9/...).
         Dim a As Archive = NewArchive(site, "sept", New Date(1999, 9, 1, 10, 0, 0))
@@ -167,7 +167,7 @@ Public Class DataLayerTests
 
         Assert.Equal(archives + 2, ArchiveManager.Count())
         Assert.Equal(bookmarks + 2, BookmarkManager.Count())
-        Assert.Equal(websites, WebsiteManager.Count())
+        Assert.Equal(websites + 1, WebsiteManager.Count())
         Assert.Equal(documents + 1, DocumentManager.Count())
         Assert.Equal(1, ArchiveManager.CountByDate(New Date(1999, 8, 1), New Date(1999, 10, 1)))
         Assert.Equal(2, ArchiveManager.CountByDate(New Date(1999, 9, 1, 10, 0, 0), New Date(1999, 12, 1, 10, 0, 0)))
@@ -323,8 +323,9 @@ Public Class DataLayerTests
             RemoveHandler DataHandler.RequestUpdate, unanswer
         End Try
 
-        Assert.ThrowsAny(Of Exception)(Function() ArchiveManager.GetByPrimaryKey(Integer.MaxValue))
-        Assert.ThrowsAny(Of Exception)(Function() New ZipTrack.EventArgs.DocumentEventArgs(Integer.MaxValue))
+        ' A missing key finds no row 0.
+        Assert.Throws(Of IndexOutOfRangeException)(Function() ArchiveManager.GetByPrimaryKey(Integer.MaxValue))
+        Assert.Throws(Of IndexOutOfRangeException)(Function() New ZipTrack.EventArgs.DocumentEventArgs(Integer.MaxValue))
     End Sub
 
 End Class

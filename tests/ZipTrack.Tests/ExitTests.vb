@@ -4,7 +4,7 @@ Public Class ExitTests
     Public Sub G16_FileExitClosesTheProgram()
         Dim main As FrmMain = TestHost.Main()
         Post(Sub() main.miExit.PerformClick())
-        Assert.True(TestHost.Exit_(), "Program.Main did not return")
+        Assert.True(TestHost.Ended(), "Program.Main did not return")
         Assert.True(main.IsDisposed)
     End Sub
 

@@ -160,7 +160,7 @@ Public Class MainWindowTests
             Dim preview As PrintPreviewDialog = WaitForForm(Of PrintPreviewDialog)()
             WaitFor(Function() pages.Count > 0 AndAlso Not pages.Last())
             Dim previewed As Integer = pages.Count
-            Assert.True(previewed >= 2, "one page for 130 lines")
+            Assert.True(previewed >= 2, "130 lines on fewer than 2 pages")
             Assert.All(pages.Take(previewed - 1), Sub(more) Assert.True(more))
             Run(Sub() preview.Close())
             Finish(started)
@@ -178,6 +178,19 @@ Public Class MainWindowTests
                                                  Return If(t.TrimEnd().EndsWith("%%EOF"), t, Nothing)
                                              End Function, False)
             Assert.Equal(previewed, Text.RegularExpressions.Regex.Matches(pdfText, "/Type\s*/Page[^s]").Count)
+
+            ' A preview after a Print shows its pages again and prints none.
+            Dim printed As String() = Directory.GetFiles(pdfFolder, "*.pdf")
+            pages.Clear()
+            started = Post(Sub() main.miPrintPreview.PerformClick())
+            preview = WaitForForm(Of PrintPreviewDialog)()
+            WaitFor(Function() pages.Count > 0 AndAlso Not pages.Last())
+            Dim shown As Array = Run(Function() CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(preview.PrintPreviewControl), Array))
+            Run(Sub() preview.Close())
+            Finish(started)
+            Assert.Equal(previewed, shown.Length)
+            Threading.Thread.Sleep(5000)
+            Assert.Empty(Directory.GetFiles(pdfFolder, "*.pdf").Except(printed))
         Finally
             RemoveHandler document.PrintPage, counter
         End Try

@@ -33,10 +33,18 @@ Public Class SearchTests
         Assert.StartsWith("An error was encountered when attempting to parse the source text.", AnswerMessage(DialogResult.OK))
         Finish(started)
 
+        ' Match case: the text's case differs from the pattern's.
         Run(Sub()
                 search.chkWholeWord.Checked = False
                 search.chkIgnoreCase.Checked = True
-                search.txtFind.Text = "Hello world"
+                search.txtFind.Text = "hello WORLD"
+            End Sub)
+        started = Post(Sub() search.btnFind.PerformClick())
+        Assert.Equal("No records were found that match this criteria.", AnswerMessage(DialogResult.OK))
+        Finish(started)
+
+        Run(Sub()
+                search.chkIgnoreCase.Checked = False
                 search.btnFind.PerformClick()
                 Assert.Equal(1, search.lvResults.Items.Count)
                 search.lvResults.Items(0).Selected = True

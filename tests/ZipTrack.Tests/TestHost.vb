@@ -42,6 +42,13 @@ Friend Module TestHost
     ''' </summary>
     Friend Function Exit_() As Boolean
         If m_Ui.IsAlive Then Post(Sub() If Not m_Main.IsDisposed Then m_Main.Close())
+        Return Ended()
+    End Function
+
+    ''' <summary>
+    ''' Waits, closing nothing, for Program.Main to return.
+    ''' </summary>
+    Friend Function Ended() As Boolean
         Return m_Ui.Join(20000)
     End Function
 

@@ -13,8 +13,6 @@ Public Class TabStrip
 
     Private Const HeaderHeight As Integer = 22
 
-    Public Event TabStripItemSelectionChanged As TabStripItemChangedHandler
-
     Private ReadOnly m_Items As New TabStripItemCollection()
     Private m_SelectedItem As TabStripItem = Nothing
 
@@ -43,7 +41,6 @@ Public Class TabStrip
                 item.Selected = item Is value
             Next
             Invalidate()
-            RaiseEvent TabStripItemSelectionChanged(New TabStripItemChangedEventArgs(value, TabStripItemChangeTypes.SelectionChanged))
         End Set
     End Property
 
@@ -157,23 +154,9 @@ End Class
 
 Public Class TabStripItemChangedEventArgs
     Inherits System.EventArgs
-
-    Public Sub New(ByVal item As TabStripItem, ByVal changeType As TabStripItemChangeTypes)
-        Me.Item = item
-        Me.ChangeType = changeType
-    End Sub
-
-    Public ReadOnly Property Item() As TabStripItem
-    Public ReadOnly Property ChangeType() As TabStripItemChangeTypes
 End Class
 
 Public Class TabStripItemClosingEventArgs
     Inherits CancelEventArgs
-
-    Public Sub New(ByVal item As TabStripItem)
-        Me.Item = item
-    End Sub
-
-    Public ReadOnly Property Item() As TabStripItem
 End Class
 End Namespace

@@ -179,9 +179,11 @@ Friend Class CodeControl
             ' Preview also raises PrintPage, so it needs its own fresh reader just like Print.
             myReader = New StringReader(strText)
             PrintPreviewDialog1.UseAntiAlias = True
-            ' Mono's preview leaves its own print controller on the document; Print needs the one
-            ' the document had.
+            ' Mono's preview prints to the printer with a controller that the print dialog left on
+            ' the document, so the preview starts from a plain one; and it leaves its own on the
+            ' document, so Print gets back the one the document had.
             Dim controller As System.Drawing.Printing.PrintController = ThePrintDocument.PrintController
+            ThePrintDocument.PrintController = New System.Drawing.Printing.StandardPrintController
             Dim PrintPreview1 As New PrintPreviewDialog
             With PrintPreview1
                 .Document = ThePrintDocument

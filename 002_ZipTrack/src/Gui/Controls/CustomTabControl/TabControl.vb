@@ -8,7 +8,7 @@ Imports System.Drawing.Drawing2D
 Namespace Gui.Controls.CustomTabControl
 
     ''' <summary>
-    ''' A strip of tabs above (or below) its pages. Every page stays visible and docked under the
+    ''' A strip of tabs above its pages. Every page stays visible and docked under the
     ''' strip, so each hosted control is created and loaded with the window; selecting a page brings
     ''' it to the front.
     ''' </summary>
@@ -19,7 +19,6 @@ Namespace Gui.Controls.CustomTabControl
 
         Private ReadOnly m_TabPages As TabPageCollection
         Private m_SelectedPage As TabPage = Nothing
-        Private m_Alignment As TabAlignment = TabAlignment.Top
         Private m_TabHeight As Integer = 21
         Private m_TabTop As Integer = 1
 
@@ -49,15 +48,7 @@ Namespace Gui.Controls.CustomTabControl
             End Get
         End Property
 
-        Public Property Alignment() As TabAlignment
-            Get
-                Return m_Alignment
-            End Get
-            Set(ByVal value As TabAlignment)
-                m_Alignment = value
-                UpdatePadding()
-            End Set
-        End Property
+        Public Property Alignment() As TabAlignment = TabAlignment.Top
 
         Public Property TabHeight() As Integer
             Get
@@ -136,16 +127,11 @@ Namespace Gui.Controls.CustomTabControl
         ''' The pages are docked inside the padding, which leaves the strip's band free.
         ''' </summary>
         Private Sub UpdatePadding()
-            Dim band As Integer = m_TabTop + m_TabHeight
-            If m_Alignment = TabAlignment.Top Then
-                Padding = New Padding(0, band, 0, 0)
-            Else
-                Padding = New Padding(0, 0, 0, band)
-            End If
+            Padding = New Padding(0, m_TabTop + m_TabHeight, 0, 0)
         End Sub
 
         ''' <summary>
-        ''' Tabs are as wide as their text and run from the left or the right edge.
+        ''' Tabs are as wide as their text and run from the left edge.
         ''' </summary>
         Private Function GetTabBounds(ByVal index As Integer) As Rectangle
             Dim x As Integer = 2
@@ -154,10 +140,7 @@ Namespace Gui.Controls.CustomTabControl
                 x += width
                 width = TextRenderer.MeasureText(m_TabPages(i).Text, Font).Width + 16
             Next
-            If TabsDirection = FlowDirection.RightToLeft Then x = ClientSize.Width - x - width
-            Dim y As Integer = m_TabTop
-            If m_Alignment = TabAlignment.Bottom Then y = ClientSize.Height - m_TabTop - m_TabHeight
-            Return New Rectangle(x, y, width, m_TabHeight)
+            Return New Rectangle(x, m_TabTop, width, m_TabHeight)
         End Function
 
 #End Region
@@ -167,8 +150,7 @@ Namespace Gui.Controls.CustomTabControl
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             e.Graphics.SmoothingMode = SmoothingMode
-            Dim band As New Rectangle(0, 0, ClientSize.Width, Padding.Top + Padding.Bottom)
-            If m_Alignment = TabAlignment.Bottom Then band.Y = ClientSize.Height - band.Height
+            Dim band As New Rectangle(0, 0, ClientSize.Width, Padding.Top)
             If band.Width <= 0 OrElse band.Height <= 0 Then Return
             Using brush As New LinearGradientBrush(band, BackHighColor, BackLowColor, LinearGradientMode.Vertical)
                 e.Graphics.FillRectangle(brush, band)
