@@ -67,9 +67,7 @@ Public Class BookmarkTests
         Assert.Equal({"renamed", "edited", "http://example.test/second"}, {second.Name, second.Notes, second.WebUrl})
 
         Run(Sub() grid.CurrentCell = grid(2, 1))
-        started = Post(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)))
-        Assert.Equal("Are you sure you want to delete?", AnswerMessage(DialogResult.Yes))
-        Finish(started)
+        Assert.Equal("Are you sure you want to delete?", AnswerMessage(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)), DialogResult.Yes))
         Assert.Equal({"first"}, Managers.BookmarkManager.GetBookmarksByArchiveID(a.ArchiveID).Select(Function(x) x.Name))
         Assert.Equal(1, Rows(grid))
     End Sub

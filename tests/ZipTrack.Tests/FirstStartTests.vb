@@ -25,9 +25,7 @@ Public Class FirstStartTests
     Public Sub G3_NewArchiveBeforeAWebsiteIsChosenAsksForOne()
         Dim main As FrmMain = TestHost.Main()
         Dim archives As Integer = Managers.ArchiveManager.Count()
-        Dim started As IAsyncResult = Post(Sub() main.miNew.PerformClick())
-        Assert.Equal("To begin archive indexing, you must select a Website from the list.", AnswerMessage(DialogResult.OK))
-        Finish(started)
+        Assert.Equal("To begin archive indexing, you must select a Website from the list.", AnswerMessage(Sub() main.miNew.PerformClick(), DialogResult.OK))
         Assert.Equal(archives, Managers.ArchiveManager.Count())
     End Sub
 

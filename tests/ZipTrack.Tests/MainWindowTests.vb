@@ -134,14 +134,10 @@ Public Class MainWindowTests
         Dim readme As Integer = Managers.DocumentManager.GetDocumentsByArchiveID(a.ArchiveID)(1).DocumentID
 
         Run(Sub() grid.CurrentCell = grid(2, 1))
-        Dim started As IAsyncResult = Post(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)))
-        Assert.Equal("Are you sure you want to delete?", AnswerMessage(DialogResult.No))
-        Finish(started)
+        Assert.Equal("Are you sure you want to delete?", AnswerMessage(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)), DialogResult.No))
         Assert.Equal(3, Rows(grid))
 
-        started = Post(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)))
-        AnswerMessage(DialogResult.Yes)
-        Finish(started)
+        AnswerMessage(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)), DialogResult.Yes)
         Assert.DoesNotContain(readme, Managers.DocumentManager.GetDocumentsByArchiveID(a.ArchiveID).Select(Function(d) d.DocumentID))
         Assert.Equal(2, Rows(grid))
     End Sub

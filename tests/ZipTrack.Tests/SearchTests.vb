@@ -24,14 +24,10 @@ Public Class SearchTests
 
         Run(Sub() search.txtFind.Text = "hell")
         Run(Sub() search.chkWholeWord.Checked = True)
-        Dim started As IAsyncResult = Post(Sub() search.btnFind.PerformClick())
-        Assert.Equal("No records were found that match this criteria.", AnswerMessage(DialogResult.OK))
-        Finish(started)
+        Assert.Equal("No records were found that match this criteria.", AnswerMessage(Sub() search.btnFind.PerformClick(), DialogResult.OK))
 
         Run(Sub() search.txtFind.Text = "(")
-        started = Post(Sub() search.btnFind.PerformClick())
-        Assert.StartsWith("An error was encountered when attempting to parse the source text.", AnswerMessage(DialogResult.OK))
-        Finish(started)
+        Assert.StartsWith("An error was encountered when attempting to parse the source text.", AnswerMessage(Sub() search.btnFind.PerformClick(), DialogResult.OK))
 
         ' Match case: the text's case differs from the pattern's.
         Run(Sub()
@@ -39,9 +35,7 @@ Public Class SearchTests
                 search.chkIgnoreCase.Checked = True
                 search.txtFind.Text = "hello WORLD"
             End Sub)
-        started = Post(Sub() search.btnFind.PerformClick())
-        Assert.Equal("No records were found that match this criteria.", AnswerMessage(DialogResult.OK))
-        Finish(started)
+        Assert.Equal("No records were found that match this criteria.", AnswerMessage(Sub() search.btnFind.PerformClick(), DialogResult.OK))
 
         Run(Sub()
                 search.chkIgnoreCase.Checked = False

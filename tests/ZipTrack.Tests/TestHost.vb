@@ -111,6 +111,17 @@ Friend Module TestHost
     End Function
 
     ''' <summary>
+    ''' Starts an action that shows a message box, answers it, waits for the action to end and
+    ''' returns the message's text.
+    ''' </summary>
+    Friend Function AnswerMessage(ByVal a As Action, ByVal answer As DialogResult) As String
+        Dim started As IAsyncResult = Post(a)
+        Dim text As String = AnswerMessage(answer)
+        Finish(started)
+        Return text
+    End Function
+
+    ''' <summary>
     ''' Answers the open file dialog with the title as a user does: types the file's path and clicks
     ''' Open (the fields of Mono's FileDialog and of its form), again while the dialog is still
     ''' settling and stays open.
