@@ -264,11 +264,12 @@ Public Class DataLayerTests
         ' Requests of this thread only: the window's grids ask for rows while they paint.
         Dim raised As New List(Of String)
         Dim tester As Threading.Thread = Threading.Thread.CurrentThread
-        Dim onUpdate As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("update")
-        Dim onInsert As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("insert")
-        Dim onDataset As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("dataset")
-        Dim onRow As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("row")
-        Dim onScalar As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add("scalar")
+        Dim record As Func(Of String, DataRequestEventHandler) = Function(name) Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then raised.Add(name)
+        Dim onUpdate As DataRequestEventHandler = record("update")
+        Dim onInsert As DataRequestEventHandler = record("insert")
+        Dim onDataset As DataRequestEventHandler = record("dataset")
+        Dim onRow As DataRequestEventHandler = record("row")
+        Dim onScalar As DataRequestEventHandler = record("scalar")
         AddHandler DataHandler.RequestUpdate, onUpdate
         AddHandler DataHandler.RequestInsert, onInsert
         AddHandler DataHandler.RequestDataset, onDataset

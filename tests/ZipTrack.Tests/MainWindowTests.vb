@@ -151,20 +151,27 @@ Public Class MainWindowTests
         Dim pages As New List(Of Boolean)
         Dim counter As Drawing.Printing.PrintPageEventHandler = Sub(sender, e) pages.Add(e.HasMorePages)
         AddHandler document.PrintPage, counter
+        ' Print Preview until the pages are raised; gives the number of pages the preview shows.
+        Dim previewPages As Func(Of Integer) = Function()
+                                                   pages.Clear()
+                                                   Dim previewing As IAsyncResult = Post(Sub() main.miPrintPreview.PerformClick())
+                                                   Dim preview As PrintPreviewDialog = WaitForForm(Of PrintPreviewDialog)()
+                                                   WaitFor(Function() pages.Count > 0 AndAlso Not pages.Last())
+                                                   Dim shown As Array = Run(Function() CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(preview.PrintPreviewControl), Array))
+                                                   Run(Sub() preview.Close())
+                                                   Finish(previewing)
+                                                   Return shown.Length
+                                               End Function
         Try
-            Dim started As IAsyncResult = Post(Sub() main.miPrintPreview.PerformClick())
-            Dim preview As PrintPreviewDialog = WaitForForm(Of PrintPreviewDialog)()
-            WaitFor(Function() pages.Count > 0 AndAlso Not pages.Last())
+            previewPages()
             Dim previewed As Integer = pages.Count
             Assert.True(previewed >= 2, "130 lines on fewer than 2 pages")
             Assert.All(pages.Take(previewed - 1), Sub(more) Assert.True(more))
-            Run(Sub() preview.Close())
-            Finish(started)
 
             Dim pdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
             Dim printedBefore As Date = Date.Now
             pages.Clear()
-            started = Post(Sub() main.miPrint.PerformClick())
+            Dim started As IAsyncResult = Post(Sub() main.miPrint.PerformClick())
             ClickDialogButton(Of PrintDialog)("accept_button")
             Finish(started)
             Assert.Equal(previewed, pages.Count)
@@ -177,14 +184,7 @@ Public Class MainWindowTests
 
             ' A preview after a Print shows its pages again and prints none.
             Dim printed As String() = Directory.GetFiles(pdfFolder, "*.pdf")
-            pages.Clear()
-            started = Post(Sub() main.miPrintPreview.PerformClick())
-            preview = WaitForForm(Of PrintPreviewDialog)()
-            WaitFor(Function() pages.Count > 0 AndAlso Not pages.Last())
-            Dim shown As Array = Run(Function() CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(preview.PrintPreviewControl), Array))
-            Run(Sub() preview.Close())
-            Finish(started)
-            Assert.Equal(previewed, shown.Length)
+            Assert.Equal(previewed, previewPages())
             Threading.Thread.Sleep(5000)
             Assert.Empty(Directory.GetFiles(pdfFolder, "*.pdf").Except(printed))
         Finally
