@@ -81,6 +81,20 @@ Public Class DataLayerTests
                                       WebsiteManager.GetAllWebsites().Single(Function(x) x.WebsiteID = site.WebsiteID), New Website(WebsiteManager.GetWebsiteTableWhere(bySite).Rows.Cast(Of Schema.WebsiteRow)().Single())}
             Assert.Equal({CObj(site.WebsiteID), site.Name, site.Password, site.UserName, site.WebsiteUrl}, {CObj(found.WebsiteID), found.Name, found.Password, found.UserName, found.WebsiteUrl})
         Next
+
+        ' The typed tables find their rows by key, and the typed dataset reads its own XML back.
+        Assert.Equal(a.ArchiveID, ArchiveManager.GetArchiveTableWhere(byArchive).FindByPrimaryKey(a.ArchiveID).ArchiveID)
+        Assert.Equal(b.BookmarkID, BookmarkManager.GetBookmarkTableWhere(byArchive).FindByPrimaryKey(b.BookmarkID).BookmarkID)
+        Assert.Equal(site.WebsiteID, WebsiteManager.GetWebsiteTableWhere(bySite).FindByPrimaryKey(site.WebsiteID).WebsiteID)
+        Dim documents As Schema.DocumentTable = DocumentManager.GetDocumentTableWhere(byArchive)
+        AssertSameDocument(d, New Document(documents.FindByPrimaryKey(d.DocumentID)))
+        Dim data As New Schema.dbArchiveDataset
+        data.DocumentTable.ImportRow(documents(0))
+        Dim serializer As New Xml.Serialization.XmlSerializer(GetType(Schema.dbArchiveDataset))
+        Dim xml As New IO.StringWriter
+        serializer.Serialize(xml, data)
+        Dim back As Schema.dbArchiveDataset = CType(serializer.Deserialize(New IO.StringReader(xml.ToString())), Schema.dbArchiveDataset)
+        AssertSameDocument(d, New Document(back.DocumentTable(0)))
     End Sub
 
     <Fact>
@@ -144,6 +158,19 @@ Public Class DataLayerTests
         Assert.Equal({kept.ArchiveID}, ArchiveManager.GetArchivesByWebsiteID(site.WebsiteID).Select(Function(x) x.ArchiveID))
         ArchiveManager.DeleteWhere("[WebsiteID]=" & site.WebsiteID)
         Assert.Empty(ArchiveManager.GetArchivesByWebsiteID(site.WebsiteID))
+
+        ' A failing delete reaches the caller.
+        Dim tester As Threading.Thread = Threading.Thread.CurrentThread
+        Dim fail As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) If Threading.Thread.CurrentThread Is tester Then Throw New InvalidOperationException("database unavailable")
+        AddHandler DataHandler.RequestUpdate, fail
+        Try
+            Assert.Throws(Of InvalidOperationException)(Sub() DocumentManager.Delete(1))
+            Assert.Throws(Of InvalidOperationException)(Sub() BookmarkManager.Delete(1))
+            Assert.Throws(Of InvalidOperationException)(Sub() ArchiveManager.Delete(1))
+            Assert.Throws(Of InvalidOperationException)(Sub() WebsiteManager.Delete(1))
+        Finally
+            RemoveHandler DataHandler.RequestUpdate, fail
+        End Try
 
         Dim other As Website = NewWebsite()
         WebsiteManager.Delete(site.WebsiteID)
@@ -257,6 +284,14 @@ Public Class DataLayerTests
         Dim items As New List(Of Archive)(list)
         items.Sort(New PropertyComparer(Of Archive)("Name", ListSortDirection.Ascending))
         Assert.Equal({"a", "b", "c"}, items.Select(Function(x) x.Name))
+
+        ' A bound control hears of the new order, and an unset value sorts first.
+        Dim resets As Integer = 0
+        AddHandler list.ListChanged, Sub(sender, e) If e.ListChangedType = ListChangedType.Reset Then resets += 1
+        list(1).Name = Nothing
+        sortable.ApplySort(TypeDescriptor.GetProperties(GetType(Archive))("Name"), ListSortDirection.Ascending)
+        Assert.Equal({Nothing, "a", "c"}, list.Select(Function(x) x.Name))
+        Assert.Equal(1, resets)
     End Sub
 
     <Fact>
@@ -324,9 +359,11 @@ Public Class DataLayerTests
             RemoveHandler DataHandler.RequestUpdate, unanswer
         End Try
 
-        ' A missing key finds no row 0.
-        Assert.Throws(Of IndexOutOfRangeException)(Function() ArchiveManager.GetByPrimaryKey(Integer.MaxValue))
-        Assert.Throws(Of IndexOutOfRangeException)(Function() New ZipTrack.EventArgs.DocumentEventArgs(Integer.MaxValue))
+        ' A missing key finds nothing.
+        Assert.Null(ArchiveManager.GetByPrimaryKey(Integer.MaxValue))
+        Assert.Null(BookmarkManager.GetByPrimaryKey(Integer.MaxValue))
+        Assert.Null(WebsiteManager.GetByPrimaryKey(Integer.MaxValue))
+        Assert.Null(New ZipTrack.EventArgs.DocumentEventArgs(Integer.MaxValue).Document)
     End Sub
 
 End Class

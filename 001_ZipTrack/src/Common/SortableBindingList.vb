@@ -26,6 +26,8 @@ Namespace Common
                 items.Sort(propertyComparer)
 
                 _isSorted = True
+                ' Bound controls redraw in the new order only when told the list was reset.
+                Me.OnListChanged(New ListChangedEventArgs(ListChangedType.Reset, -1))
             Else
                 _isSorted = False
             End If
@@ -101,8 +103,12 @@ Namespace Common
             Dim result As Integer
 
             ' IComparable values compare directly. Otherwise equal values give 0 and the rest
-            ' compare by their strings. The x value must not be Nothing.
-            If TypeOf xValue Is IComparable Then
+            ' compare by their strings. Nothing sorts before any value.
+            If xValue Is Nothing Then
+                result = If(yValue Is Nothing, 0, -1)
+            ElseIf yValue Is Nothing Then
+                result = 1
+            ElseIf TypeOf xValue Is IComparable Then
                 result = CType(xValue, IComparable).CompareTo(yValue)
             ElseIf xValue.Equals(yValue) Then
                 result = 0

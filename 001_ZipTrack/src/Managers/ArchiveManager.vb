@@ -29,6 +29,7 @@ Namespace Managers
         sql.Append(" [ArchiveID]=" + ArchiveID.ToString)
       dt = DataHandler.GetDataTable(sql.ToString)
       dr = Nothing
+      If dt.Rows.Count = 0 Then Return Nothing
       dr = dt.Rows(0)
       Dim biz As New Archive
         biz.ArchiveID = Utility.NullToZero(dr("ArchiveID"))
@@ -232,9 +233,10 @@ Namespace Managers
         Dim sql As New StringBuilder
         sql.Append("DELETE FROM [Archives] WHERE ")
         sql.Append(" [ArchiveID]=" + ArchiveID.ToString)
-        dt = DataHandler.GetDataTable(sql.ToString)
+        DataHandler.Update(sql.ToString)
       Catch ex As Exception
         ' an error has occurred
+        Throw
       End Try
 
     End Sub

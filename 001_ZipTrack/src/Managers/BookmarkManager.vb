@@ -28,6 +28,7 @@ Namespace Managers
 			Dim dt As DataTable = DataHandler.GetDataTable(sbSQL.ToString)
 			Dim row As DataRow = Nothing
 
+			If dt.Rows.Count = 0 Then Return Nothing
 			row = dt.Rows(0)
 
 			Dim biz As New ZipTrack.Business.Bookmark
@@ -261,9 +262,10 @@ Namespace Managers
 				sbSQL.Append("DELETE FROM [Bookmarks] WHERE ")
 				sbSQL.Append(" [BookmarkID]=" & BookmarkID.ToString)
 				
-				DataHandler.GetDataTable(sbSQL.ToString)
+				DataHandler.Update(sbSQL.ToString)
 				
 			Catch ex As Exception
+				Throw
 			End Try
 
 		End Sub

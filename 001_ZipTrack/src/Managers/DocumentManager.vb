@@ -23,6 +23,7 @@ Public NotInheritable Class DocumentManager
         dt = Common.DataHandler.GetDataTable(sql.ToString)
         Dim dr As DataRow = Nothing
 
+        If dt.Rows.Count = 0 Then Return Nothing
         dr = dt.Rows(0)
 
         Dim biz As New ZipTrack.Business.Document
@@ -263,8 +264,9 @@ Public NotInheritable Class DocumentManager
 			sql.Append("DELETE FROM [Documents] WHERE ")
 			sql.Append(" [DocumentID]=" & DocumentID.ToString)
 			
-			Common.DataHandler.GetDataTable(sql.ToString)
+			Common.DataHandler.Update(sql.ToString)
 		Catch ex As Exception
+			Throw
     End Try
     	End Sub
 	

@@ -15,6 +15,7 @@ Namespace Managers
             sql.Append(" [WebsiteID]=" + WebsiteID.ToString)
             Dim dt As DataTable = ZipTrack.Common.DataHandler.GetDataTable(sql.ToString)
             Dim row As DataRow = Nothing
+            If dt.Rows.Count = 0 Then Return Nothing
             row = dt.Rows(0)
             Dim entity As New Business.Website
 
@@ -263,9 +264,9 @@ Namespace Managers
                 Dim sql As New StringBuilder
                 sql.Append("DELETE FROM [Websites] WHERE ")
                 sql.Append(" [WebsiteID]=" + WebsiteID.ToString)
-                ZipTrack.Common.DataHandler.GetDataTable(sql.ToString)
+                ZipTrack.Common.DataHandler.Update(sql.ToString)
             Catch ex As Exception
-                'do nothing
+                Throw
             End Try
         End Sub
 

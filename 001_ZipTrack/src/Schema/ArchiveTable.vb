@@ -133,8 +133,7 @@ Public Class ArchiveTable
     End Sub
 
     ''' <summary>
-    ''' Rows.Find throws MissingPrimaryKeyException when the table has no primary key. InitClass
-    ''' sets none, so one must be assigned before this is called. Returns Nothing when no row
+    ''' Rows.Find uses the primary key that InitClass sets on ArchiveID. Returns Nothing when no row
     ''' matches.
     ''' </summary>
     Public Function FindByPrimaryKey(ByVal ArchiveID As Integer) As ArchiveRow
@@ -174,8 +173,8 @@ Public Class ArchiveTable
     End Sub
 
     ''' <summary>
-    ''' Every column allows DBNull, and no primary key or unique constraint is declared, so
-    ''' duplicate IDs are accepted.
+    ''' ArchiveID is the primary key, so it must be unique and not null; every other column allows
+    ''' DBNull.
     ''' </summary>
     Private Sub InitClass()
         Me.m_ArchiveIDColumn = New System.Data.DataColumn("ArchiveID", GetType(System.Int32), Nothing, System.Data.MappingType.Element)
@@ -231,6 +230,7 @@ Public Class ArchiveTable
         Me.m_WebsiteIDColumn.AllowDBNull = True
         Me.m_WebsiteIDColumn.Caption = "Website"
         Me.m_WebsiteIDColumn.DefaultValue = 0
+        Me.PrimaryKey = New System.Data.DataColumn() {Me.m_ArchiveIDColumn}
 
     End Sub
 

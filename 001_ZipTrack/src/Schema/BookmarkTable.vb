@@ -99,7 +99,8 @@ Public Class BookmarkRow
     End Function
 
     ''' <summary>
-    ''' Works for every column here because InitClass sets AllowDBNull on all of them.
+    ''' Throws NoNullAllowedException, because BookmarkID is the primary key; the other Set...Null
+    ''' methods work, as InitClass lets those columns allow DBNull.
     ''' </summary>
     Public Sub SetBookmarkIDColumnNull()
         Me(Me.m_BookmarkTable.BookmarkIDColumn) = System.Convert.DBNull
@@ -239,8 +240,8 @@ Public Class BookmarkTable
     End Sub
 
     ''' <summary>
-    ''' Needs a primary key, which InitClass does not set. Without one, Rows.Find throws
-    ''' MissingPrimaryKeyException. Returns Nothing when no row matches.
+    ''' Rows.Find uses the primary key that InitClass sets on BookmarkID. Returns Nothing when no
+    ''' row matches.
     ''' </summary>
     Public Function FindByPrimaryKey(ByVal BookmarkID As Integer) As BookmarkRow
         Return CType(MyBase.Rows.Find(New Object() {BookmarkID}), BookmarkRow)
@@ -314,6 +315,7 @@ Public Class BookmarkTable
         Me.m_WebUrlColumn.AllowDBNull = True
         Me.m_WebUrlColumn.Caption = "Web Url"
         Me.m_WebUrlColumn.DefaultValue = String.Empty
+        Me.PrimaryKey = New System.Data.DataColumn() {Me.m_BookmarkIDColumn}
 
     End Sub
 

@@ -157,8 +157,8 @@ Namespace Schema
     ''' </summary>
     Public Function FindByPrimaryKey(ByVal DocumentID As Integer) As DocumentRow
 
-      ' Rows.Find needs the table's PrimaryKey set to the DocumentID column, otherwise it throws
-      ' MissingPrimaryKeyException. It returns Nothing when no row has this ID.
+      ' Rows.Find uses the PrimaryKey that InitClass sets on the DocumentID column. It returns
+      ' Nothing when no row has this ID.
       Return CType(Me.Rows.Find(New Object() {DocumentID}), DocumentRow)
 
     End Function
@@ -210,9 +210,9 @@ Namespace Schema
     End Sub
 
     ''' <summary>
-    ''' Column order here fixes the ItemArray order in the value-based AddDocumentRow. Every column
-    ''' allows DBNull, so DocumentID gets no null or uniqueness check. Defaults are 0 for numbers
-    ''' and String.Empty for text.
+    ''' Column order here fixes the ItemArray order in the value-based AddDocumentRow. DocumentID is
+    ''' the primary key, so it must be unique and not null. Defaults are 0 for numbers and
+    ''' String.Empty for text.
     ''' </summary>
     Private Sub InitClass()
       Me.m_DocumentIDColumn = New DataColumn("DocumentID", GetType(Integer), Nothing, System.Data.MappingType.Element)
@@ -272,6 +272,7 @@ Namespace Schema
       Me.m_VersionColumn.AllowDBNull = True
       Me.m_VersionColumn.Caption = "Version"
       Me.m_VersionColumn.DefaultValue = 0
+      Me.PrimaryKey = New DataColumn() {Me.m_DocumentIDColumn}
     End Sub
 
 #End Region

@@ -117,8 +117,8 @@ Namespace Schema
     ''' </summary>
     Public Function FindByPrimaryKey(ByVal WebsiteID As Integer) As WebsiteRow
 
-      ' Needs PrimaryKey set to the WebsiteID column, else MissingPrimaryKeyException; returns
-      ' Nothing when no row matches.
+      ' Uses the PrimaryKey that InitClass sets on the WebsiteID column; returns Nothing when no
+      ' row matches.
       Return CType(Me.Rows.Find(New Object() {WebsiteID}), WebsiteRow)
 
     End Function
@@ -160,9 +160,9 @@ Namespace Schema
     End Sub
 
     ''' <summary>
-    ''' Column order fixes the ItemArray order in the value-based AddWebsiteRow. All columns allow
-    ''' DBNull; text columns default to String.Empty and WebsiteID to 0, so several new rows can
-    ''' share WebsiteID 0.
+    ''' Column order fixes the ItemArray order in the value-based AddWebsiteRow. WebsiteID is the
+    ''' primary key, so it must be unique and not null; the other columns allow DBNull. Text
+    ''' columns default to String.Empty and WebsiteID to 0.
     ''' </summary>
     Private Sub InitClass()
       Me.m_WebsiteIDColumn = New DataColumn("WebsiteID", GetType(Integer), Nothing, System.Data.MappingType.Element)
@@ -190,6 +190,7 @@ Namespace Schema
       Me.m_WebsiteUrlColumn.AllowDBNull = True
       Me.m_WebsiteUrlColumn.Caption = "Website Url"
       Me.m_WebsiteUrlColumn.DefaultValue = String.Empty
+      Me.PrimaryKey = New DataColumn() {Me.m_WebsiteIDColumn}
     End Sub
 
 #End Region

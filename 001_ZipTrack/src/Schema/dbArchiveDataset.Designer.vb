@@ -159,10 +159,6 @@ Public Class dbArchiveDataset
 
         Me.EnforceConstraints = ds.EnforceConstraints
 
-        Me.Merge(ds, False, System.Data.MissingSchemaAction.Add)
-
-        Me.InitVars
-
         If (Not (ds.Tables("ArchiveTable")) Is Nothing) Then
             Me.Tables.Add(New ArchiveTable(ds.Tables("ArchiveTable")))
         End If
@@ -178,6 +174,10 @@ Public Class dbArchiveDataset
         If (Not (ds.Tables("WebsiteTable")) Is Nothing) Then
             Me.Tables.Add(New WebsiteTable(ds.Tables("WebsiteTable")))
         End If
+
+        Me.Merge(ds, False, System.Data.MissingSchemaAction.Add)
+
+        Me.InitVars
     End Sub
 
     Protected Overrides Function GetSchemaSerializable() As XmlSchema
