@@ -44,7 +44,9 @@ Public Class FrmMain
 
         Catch ex As Exception
 
-            ' Do nothing for now.        
+            ' The window cannot work without its pages and handlers.
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Close()
         End Try
 
     End Sub
@@ -76,7 +78,7 @@ Public Class FrmMain
 
         Catch ex As Exception
 
-            ' Don't do anything (for now).
+            MessageBox.Show(ex.Message, "Open Archive", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -98,7 +100,9 @@ Public Class FrmMain
             ' First clear out the list.
             GroupSelect1.ListViewControl.Items.Clear()
 
-            If GroupSelect1.GroupCombo.SelectedItem Is Nothing Then Return
+            ' With no website chosen (nothing, or the "Select item here..." placeholder), none is
+            ' listed, so choosing one again lists it anew.
+            If TypeOf GroupSelect1.GroupCombo.SelectedItem IsNot Gui.Components.ComboBoxItem Then LastWebsiteID = 0 : Return
 
             Dim itm As Gui.Components.ComboBoxItem = TryCast(GroupSelect1.GroupCombo.SelectedItem, Gui.Components.ComboBoxItem)
             Dim websiteId As Integer = itm.PrimaryID
@@ -147,7 +151,7 @@ Public Class FrmMain
 
         Catch ex As Exception
 
-            ' Eat exceptions for now.
+            MessageBox.Show(ex.Message, "List Archives", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

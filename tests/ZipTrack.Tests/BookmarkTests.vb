@@ -70,6 +70,17 @@ Public Class BookmarkTests
         Assert.Equal("Are you sure you want to delete?", AnswerMessage(Sub() Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Delete)), DialogResult.Yes))
         Assert.Equal({"first"}, Managers.BookmarkManager.GetBookmarksByArchiveID(a.ArchiveID).Select(Function(x) x.Name))
         Assert.Equal(1, Rows(grid))
+
+        ' Finding a bookmark's row makes it current; an archive without bookmarks shows no notes.
+        Dim third As Integer = Managers.BookmarkManager.Insert(New Business.Bookmark With {.ArchiveID = a.ArchiveID, .Name = "third", .Notes = "third notes"})
+        Run(Sub()
+                grid.Databind()
+                grid.ChangeCurrentRow(third)
+                Assert.Equal({1, "third notes"}, {CObj(grid.CurrentRow.Index), view.txtNote.Text})
+            End Sub)
+        SelectWebsite(15)
+        OpenArchive(StoreArchive(13, MakeZip("unmarked", {"a.vb", "x", ""})))
+        Run(Sub() Assert.Equal("", view.txtNote.Text))
     End Sub
 
 End Class

@@ -19,6 +19,13 @@ Public Class FirstStartTests
             End Sub)
         Assert.Single(Bookmarks().SplitContainer2.Panel1.Controls.OfType(Of Gui.Components.BookmarkGrid)())
         Assert.Single(Documents().SplitContainer2.Panel1.Controls.OfType(Of Gui.Components.DocumentGrid)())
+        ' Enter, or finding a row, on the grids before any archive is bound does nothing.
+        Run(Sub()
+                Raise(DocumentGrid(), "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Raise(BookmarkGrid(), "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                DocumentGrid().ChangeCurrentRow(1)
+                BookmarkGrid().ChangeCurrentRow(1)
+            End Sub)
     End Sub
 
     <Fact>

@@ -94,13 +94,17 @@ Public Class MainWindowTests
         OpenArchive(StoreArchive(7, SampleZip()))
         Dim grid As DocumentGrid = DocumentGrid()
         Dim viewer As ICSharpCode.TextEditor.TextEditorControl = Run(Function() Documents().CodeControl1.TextEditor1)
+        Dim shown As New List(Of String)
+        AddHandler grid.DocumentChanged, Sub(sender, e) shown.Add(e.Document.Name)
         Run(Sub()
                 grid.CurrentCell = grid(2, 1)
                 Assert.Equal("read me", viewer.Text)
-                viewer.Text = ""
+                shown.Clear()
                 Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-                Assert.Equal("read me", viewer.Text)
-                ' Enter also moves the grid on to the next row, as it does for a user.
+                ' Enter shows the row's document, then moves the grid on to the next row, as it
+                ' does for a user: the dll, whose comment shows over an empty viewer.
+                Assert.Equal({"docs/readme.txt", "bin/app.dll"}, shown.Distinct())
+                Assert.Equal({"", "a dll"}, {viewer.Text, Documents().txtComment.Text})
                 grid.CurrentCell = grid(2, 1)
                 viewer.Text = ""
                 Raise(grid, "OnDoubleClick", System.EventArgs.Empty)

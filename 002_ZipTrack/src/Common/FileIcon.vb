@@ -175,7 +175,9 @@ Namespace Common
             Friend Shared Function GetFileTypeInfo(ByVal Extension As String) As String
                 Dim fileType As String = String.Empty
                 Dim shinfo As New SHFILEINFO
-                Win32.SHGetFileInfo(Extension, 0UI, shinfo, CUInt(Marshal.SizeOf(shinfo)), SHGFI_TYPENAME)
+                ' With SHGFI_USEFILEATTRIBUTES the shell answers for the bare extension, which need
+                ' not name an existing file.
+                Win32.SHGetFileInfo(Extension, FILE_ATTRIBUTE_NORMAL, shinfo, CUInt(Marshal.SizeOf(shinfo)), SHGFI_TYPENAME Or SHGFI_USEFILEATTRIBUTES)
 
                 If Not String.IsNullOrEmpty(shinfo.szTypeName) Then
                     fileType = Convert.ToString(shinfo.szTypeName.Trim())

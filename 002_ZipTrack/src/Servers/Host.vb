@@ -88,9 +88,13 @@ Namespace Servers
             command.Connection = connection
             command.CommandText = sql
             connection.Open()
-            Dim i As Integer = command.ExecuteNonQuery()
-            connection.Close()
-            connection.Dispose()
+            Dim i As Integer
+            Try
+                i = command.ExecuteNonQuery()
+            Finally
+                connection.Close()
+                connection.Dispose()
+            End Try
 
             Return i
         End Function
@@ -114,16 +118,19 @@ Namespace Servers
 			command.Connection = connection
 			command.CommandText = sql
 			connection.Open()
-			command.ExecuteNonQuery()
-			If GetID = True Then
-				'  Get the last inserted ID.
-				command.CommandText = "SELECT @@IDENTITY"
-				' @@IDENTITY comes back as Decimal and is converted to Long; if no identity value
-				' exists, DBNull is returned and the conversion throws.
-				ID = CType(command.ExecuteScalar(), Long)
-			End If
-			connection.Close()
-			connection.Dispose()
+			Try
+				command.ExecuteNonQuery()
+				If GetID = True Then
+					'  Get the last inserted ID.
+					command.CommandText = "SELECT @@IDENTITY"
+					' @@IDENTITY comes back as Decimal and is converted to Long; if no identity value
+					' exists, DBNull is returned and the conversion throws.
+					ID = CType(command.ExecuteScalar(), Long)
+				End If
+			Finally
+				connection.Close()
+				connection.Dispose()
+			End Try
 
 			Return ID
 		End Function
@@ -177,9 +184,13 @@ Namespace Servers
 			connection.Open()
 			' First column of the first row; Nothing when there are no rows, DBNull for a null
 			' value.
-			Dim result As Object = command.ExecuteScalar()
-			connection.Close()
-			connection.Dispose()
+			Dim result As Object
+			Try
+				result = command.ExecuteScalar()
+			Finally
+				connection.Close()
+				connection.Dispose()
+			End Try
 
 			Return result
 		End Function

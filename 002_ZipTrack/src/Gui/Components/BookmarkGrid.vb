@@ -62,7 +62,7 @@ Public Class BookmarkGrid
             Call ChangeCurrentCell()
             Focus()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Bookmarks", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -197,14 +197,14 @@ Public Class BookmarkGrid
 
         For Each Row As DataGridViewRow In Me.Rows
             If BookmarkID = CInt(Row.Cells(1).Value) Then
-                Rows(RowCount).Selected = True
+                Me.CurrentCell = Rows(RowCount).Cells(ColumnIndexType.BookmarkNameColumn)
                 Call ChangeCurrentCell()
                 Exit For
             End If
             RowCount += 1
         Next
-        ' Scrolls so the current row is the first one visible.
-        Me.FirstDisplayedScrollingRowIndex = Me.CurrentRow.Index
+        ' Scrolls so the current row, if any, is the first one visible.
+        If Me.CurrentRow IsNot Nothing Then Me.FirstDisplayedScrollingRowIndex = Me.CurrentRow.Index
 
     End Sub
     Private Sub ChangeCurrentCell()
@@ -253,8 +253,8 @@ Public Class BookmarkGrid
 
     End Function
     Private Sub ShowBookmarkFormFromDataGrid()
-        ' Nothing to show when the view has no rows.
-        If m_Table.DefaultView.Count = 0 Then Return
+        ' Nothing to show when the grid is unbound or the view has no rows.
+        If m_Table Is Nothing OrElse m_Table.DefaultView.Count = 0 Then Return
         Try
             Dim b As Business.Bookmark
             Dim BookmarkID As Integer = GetSelectedBookmarkID()

@@ -22,9 +22,8 @@ Public Class DataGridViewProgressCell
     Public Sub New()
         InitializeComponent()
 
-        ' Integer is given by name and resolved at run time, so the value type depends on what
-        ' Type.GetType returns for that string.
-        Me.ValueType = Type.GetType("Integer")
+        ' The cell holds a whole percentage.
+        Me.ValueType = GetType(Integer)
     End Sub
 
 
@@ -85,6 +84,8 @@ Public Class DataGridViewProgressCell
             ' percentage or a narrow cell therefore returns here, and the percent text is not
             ' drawn either.
             If width <= 0 OrElse height <= 0 Then
+                bkBrush.Dispose()
+                fgBrush.Dispose()
                 Return
             End If
 
@@ -96,12 +97,13 @@ Public Class DataGridViewProgressCell
 
             g.FillRectangle(gradientBrush, cellBounds.X + 2, cellBounds.Y + 2, _
                 Convert.ToInt32((part * cellBounds.Width) - 4), cellBounds.Height - 4)
+            gradientBrush.Dispose()
 
             Dim rectCell As Rectangle = cellBounds
             Dim rectCellBorder As New Rectangle(cellBounds.X, cellBounds.Y, cellBounds.Width - 1, cellBounds.Height - 1)
 
-            Dim penLightBorder As New Pen(New SolidBrush(SystemColors.ControlLightLight), 1)
-            Dim penHeavyBorder As New Pen(New SolidBrush(SystemColors.ControlDark), 1)
+            Dim penLightBorder As New Pen(SystemColors.ControlLightLight, 1)
+            Dim penHeavyBorder As New Pen(SystemColors.ControlDark, 1)
 
             rectCellBorder.Inflate(1, 1)
 
@@ -111,6 +113,8 @@ Public Class DataGridViewProgressCell
             g.DrawLine(penLightBorder, rectCell.X, rectCell.Y, rectCell.X, rectCell.Bottom - 1)
             g.DrawLine(penHeavyBorder, rectCell.X, rectCell.Bottom, rectCell.Right, rectCell.Bottom)
             g.DrawLine(penHeavyBorder, rectCell.Right, rectCell.Y, rectCell.Right, rectCell.Bottom)
+            penLightBorder.Dispose()
+            penHeavyBorder.Dispose()
 
             ' The text starts 6 pixels in, so it sits over the bar's left end.
             g.DrawString(percent.ToString + "%", cellStyle.Font, fgBrush, cellBounds.X + 6, cellBounds.Y + 2)
@@ -126,6 +130,8 @@ Public Class DataGridViewProgressCell
             End If
 
         End If
+        bkBrush.Dispose()
+        fgBrush.Dispose()
     End Sub
 
 End Class

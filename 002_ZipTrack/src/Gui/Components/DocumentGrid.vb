@@ -78,7 +78,7 @@ Public Class DocumentGrid
             Me.DataSource = m_Table
             Me.m_Table = m_Table
             ' DocumentID becomes the key, so the IDs must be unique. Any exception here is
-            ' swallowed and the grid stays as far as it got.
+            ' shown, and the grid stays as far as it got.
             Me.m_Table.PrimaryKey = {Me.m_Table.Columns(ZipTrack.Columns.Document.DocumentID)}
             RaiseEvent DataTableChanged(Me, m_Table)
 
@@ -86,7 +86,7 @@ Public Class DocumentGrid
             Me.ChangeCurrentCell()
             Me.Focus()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Documents", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -220,7 +220,7 @@ Public Class DocumentGrid
             End If
             rowIndex += 1
         Next
-        Me.FirstDisplayedScrollingRowIndex = CurrentRow.Index
+        If CurrentRow IsNot Nothing Then Me.FirstDisplayedScrollingRowIndex = CurrentRow.Index
     End Sub
     Private Sub ChangeCurrentCell()
         Try
@@ -270,8 +270,8 @@ Public Class DocumentGrid
 
     End Function
     Private Sub ShowDocumentFormFromDataGrid()
-        ' An empty view has no document to open.
-        If Me.m_Table.DefaultView.Count = 0 Then
+        ' An unbound grid or an empty view has no document to open.
+        If Me.m_Table Is Nothing OrElse Me.m_Table.DefaultView.Count = 0 Then
             Return
         End If
         Try

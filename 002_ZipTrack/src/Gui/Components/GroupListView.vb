@@ -77,7 +77,8 @@ Partial Public Class GroupListViewControl
                 headerBounds = New RectangleF(CSng(e.Bounds.Width - sizeF.Width) / 2 + e.Bounds.Left, CSng(e.Bounds.Height - sizeF.Height) / 2, CSng(sizeF.Width), CSng(sizeF.Height))
                 Exit Select
             Case HorizontalAlignment.Right
-                headerBounds = New RectangleF(e.Bounds.Width - CSng(e.Bounds.Width - sizeF.Width) + e.Bounds.Left, _
+                ' Text ends 4 px inside the right edge, as Left starts 4 px inside the left one.
+                headerBounds = New RectangleF(e.Bounds.Width - CSng(sizeF.Width) - 4 + e.Bounds.Left, _
                                               CSng(e.Bounds.Height - sizeF.Height) / 2, CSng(sizeF.Width), CSng(sizeF.Height))
                 Exit Select
         End Select
@@ -95,6 +96,9 @@ Partial Public Class GroupListViewControl
         End If
         'bottom last highlight
         e.Graphics.DrawLine(New Pen(borderBrush, 2.0F), e.Bounds.Left, (e.Bounds.Bottom - 1), e.Bounds.Right, (e.Bounds.Bottom - 1))
+        bgBrush.Dispose()
+        borderBrush.Dispose()
+        borderHighlightBrush.Dispose()
         ' Raises DrawColumnHeader for subscribers. DrawDefault stays False unless a handler sets
         ' it, so the default look does not paint over this.
         MyBase.OnDrawColumnHeader(e)
@@ -121,6 +125,9 @@ Partial Public Class GroupListViewControl
                 e.Graphics.SmoothingMode = SmoothingMode.HighQuality
                 e.Graphics.FillPath(focusBackgroundBrush, itemPath)
                 e.Graphics.DrawPath(focusPen, itemPath)
+                focusPen.Dispose()
+                focusBackgroundBrush.Dispose()
+                itemPath.Dispose()
             End If
 
             Dim stringFormat As StringFormat = New StringFormat()
@@ -158,7 +165,9 @@ Partial Public Class GroupListViewControl
                 Dim drawerLine As New Pen(Color.Black, 1.0F)
                 drawerLine.DashStyle = DashStyle.Dot
                 e.Graphics.DrawRectangle(drawerLine, rec)
+                drawerLine.Dispose()
             End If
+            stringFormat.Dispose()
 
         Catch ex As Exception
         End Try

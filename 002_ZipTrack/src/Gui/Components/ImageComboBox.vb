@@ -96,9 +96,9 @@ Partial Public Class ImageComboBox
             End If
         Catch
             If Not (e.Index = -1) Then
-                e.Graphics.DrawString(Me.Items(e.Index).ToString(), e.Font, New SolidBrush(e.ForeColor), Me.Bounds.Left, Me.Bounds.Top)
+                e.Graphics.DrawString(Me.Items(e.Index).ToString(), e.Font, New SolidBrush(e.ForeColor), e.Bounds.Left, e.Bounds.Top)
             Else
-                e.Graphics.DrawString(Me.Text, e.Font, New SolidBrush(e.ForeColor), Me.Bounds.Left, Me.Bounds.Top)
+                e.Graphics.DrawString(Me.Text, e.Font, New SolidBrush(e.ForeColor), e.Bounds.Left, e.Bounds.Top)
             End If
         End Try
         ' Raises DrawItem for subscribers after this drawing, including after the fallback.

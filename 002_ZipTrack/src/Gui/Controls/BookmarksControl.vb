@@ -38,7 +38,7 @@ Public Class BookmarksControl
         End If
 
         WebControl1.Navigate(url)
-        txtNote.Text = CType(e.Bookmark, Models.Bookmark).Notes
+        txtNote.Text = If(IsNothing(e), String.Empty, CType(e.Bookmark, Models.Bookmark).Notes)
         ' Switches back to the Content tab so the newly loaded page shows even when Notes was
         ' open.
         TabStrip1.SelectedItem = tabContent

@@ -106,6 +106,8 @@ Friend Class CodeControl
 
 
     Public Sub OpenFile(Optional ByVal FileName As String = "") Implements IControl.OpenFile
+        Dim previousFileURL As String = m_FileURL
+        Dim previousText As String = Me.Text
         Try
             m_FileURL = FileName
             ' An empty or nonexistent path falls back to the dialog; cancelling returns without
@@ -129,6 +131,9 @@ Friend Class CodeControl
             ' Processes queued window messages so the editor repaints with the loaded text.
             System.Windows.Forms.Application.DoEvents()
         Catch ex As Exception
+            ' A file that cannot be read leaves Save on the file that was open before.
+            m_FileURL = previousFileURL
+            Me.Text = previousText
         End Try
     End Sub
 
@@ -188,6 +193,7 @@ Friend Class CodeControl
             With PrintPreview1
                 .Document = ThePrintDocument
                 .FormBorderStyle = Windows.Forms.FormBorderStyle.Fixed3D
+                .UseAntiAlias = PrintPreviewDialog1.UseAntiAlias
                 .ShowDialog()
             End With
             ThePrintDocument.PrintController = controller
@@ -226,18 +232,20 @@ Friend Class CodeControl
                 ev.Graphics.DrawString(Line, printFont, SolidBrush, LeftMargin, YPosition, New StringFormat)
 
                 Count += 1
-                Line = myReader.ReadLine()
+                ' A full page reads no further, so its next line starts the next page.
+                If Count < LinesPerPage Then Line = myReader.ReadLine()
 
             Loop
 
             ' If more lines exist, print another page.
-            If Not Line Is Nothing Then
+            If myReader.Peek() <> -1 Then
                 ev.HasMorePages = True
             Else
                 ev.HasMorePages = False
             End If
 
             SolidBrush.Dispose()
+            printFont.Dispose()
 
         Catch ex As Exception
 
@@ -269,6 +277,8 @@ Friend Class CodeControl
                         End If
                     End With
                 End Using
+            Else
+                m_FileURL = FileName
             End If
 
 

@@ -97,8 +97,10 @@ Friend Class DocumentsControl
                 txtComment.Text = e.Document.Comment
                 RaiseEvent ContentChanged(Me, New ContentEventArgs(content, True))
 
-            ' OLE documents leave the editor and comment box showing the previous document.
-            Case ContentType.BinaryFile
+            ' Other documents, OLE among them, show their comment and an empty editor.
+            Case Else
+                CodeControl1.Clear()
+                txtComment.Text = e.Document.Comment
         End Select
 
         TabStrip1.SelectedItem = tabContent

@@ -84,8 +84,10 @@ Public Class FrmOpen
         ' Stop backgroundworker if still working
         Do While BackgroundWorker1.IsBusy
             ' CancelAsync only sets CancellationPending, which DoWork checks before each file, so
-            ' the current file still completes.
+            ' the current file still completes. The worker is no longer busy once its completion
+            ' has been handled here, on this thread.
             BackgroundWorker1.CancelAsync()
+            Application.DoEvents()
         Loop
 
         Me.Close()
@@ -108,20 +110,25 @@ Public Class FrmOpen
             files.AddRange(Me.GetFiles())
 
             archiveCount = files.Count
+            ' The website chosen when Accept is clicked is the one the archives are stored under.
+            If ImageComboBox1.SelectedItem IsNot Nothing Then _WebsiteID = DirectCast(ImageComboBox1.SelectedItem, ComboBoxItem).PrimaryID
             ProgressBar1.Maximum = archiveCount
             ProgressBar1.Visible = True
             ProgressBar1.Value = 0
             labelStatus.Text = "Begin processing " & archiveCount.ToString & " file(s).  Please wait."
 
-            ' _WebsiteID is set only by Browse, so Accept before browsing shows the bar but starts
-            ' no worker.
+            ' With no archive to store or no website chosen, no worker starts and nothing waits.
             If archiveCount > 0 AndAlso _WebsiteID > 0 Then
                 BackgroundWorker1.WorkerSupportsCancellation = True
                 BackgroundWorker1.WorkerReportsProgress = True
                 BackgroundWorker1.RunWorkerAsync(files)
+            Else
+                ProgressBar1.Visible = False
+                labelStatus.Text = " (0 of " & archiveCount.ToString & ") file(s) processed."
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Open Zip Files", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -155,7 +162,7 @@ Public Class FrmOpen
             Dim zipFile As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
             ' A file that cannot be opened or read as a zip throws here and ends the whole run;
             ' archives inserted before it stay saved.
-            Dim fileStream As New IO.FileStream(file.FullName, IO.FileMode.Open)
+            Dim fileStream As New IO.FileStream(file.FullName, IO.FileMode.Open, IO.FileAccess.Read)
 
             Using fileStream
                 zipFile = New ICSharpCode.SharpZipLib.Zip.ZipFile(fileStream)
@@ -198,9 +205,9 @@ Public Class FrmOpen
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        ' Value still holds the last reported count, so after a cancel this shows how many files
-        ' were done.
-        labelStatus.Text = " (" & ProgressBar1.Value.ToString & " of " & ProgressBar1.Maximum & ") file(s) processed.  Completed."
+        ' Value still holds the last reported count, so after a cancel or an error this shows how
+        ' many files were done; an error shows its message in place of Completed.
+        labelStatus.Text = " (" & ProgressBar1.Value.ToString & " of " & ProgressBar1.Maximum & ") file(s) processed.  " & If(e.Error Is Nothing, "Completed.", e.Error.Message)
         ProgressBar1.Value = ProgressBar1.Maximum
         ProgressBar1.Visible = False
     End Sub

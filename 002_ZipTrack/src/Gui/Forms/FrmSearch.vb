@@ -40,7 +40,7 @@ Public Class FrmSearch
 
             ' An empty archive list returns before anything is reset, so earlier results stay on
             ' screen.
-            If oArchives Is Nothing Or oArchives.Count <= 0 Then
+            If oArchives Is Nothing OrElse oArchives.Count <= 0 Then
                 Exit Sub
             End If
 
@@ -88,7 +88,10 @@ Public Class FrmSearch
             ProgressBar1.Visible = False
             labStatus.Text = "Done"
         Catch ex As Exception
-
+            ProgressBar1.Visible = False
+            SearchProgress.Visible = False
+            labBuild.Visible = False
+            MessageBox.Show(ex.Message, "Search Documents", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
