@@ -127,6 +127,11 @@ Public Class MainWindowTests
                 main.miSelectAll.PerformClick()
                 Assert.Equal(area.Text, area.SelectedText)
             End Sub)
+
+        ' Save As onto a file that exists writes the viewer's text there.
+        Dim saved As String = Path.GetTempFileName()
+        Run(Sub() Documents().CodeControl1.SaveAs(saved))
+        Assert.Equal(SourceText.Replace("'", "’"), File.ReadAllText(saved))
     End Sub
 
     <Fact>
@@ -153,7 +158,14 @@ Public Class MainWindowTests
         OpenArchive(StoreArchive(9, MakeZip("print", {"long.txt", lines, ""})))
         Dim document As Drawing.Printing.PrintDocument = Run(Function() Documents().CodeControl1.ThePrintDocument)
         Dim pages As New List(Of Boolean)
-        Dim counter As Drawing.Printing.PrintPageEventHandler = Sub(sender, e) pages.Add(e.HasMorePages)
+        ' Lines on a full page, as the viewer's Arial 10 fits them in the margins.
+        Dim perPage As Integer = 0
+        Dim counter As Drawing.Printing.PrintPageEventHandler = Sub(sender, e)
+                                                                    pages.Add(e.HasMorePages)
+                                                                    Using font As New Drawing.Font("Arial", 10)
+                                                                        perPage = CInt(Math.Ceiling(e.MarginBounds.Height / font.GetHeight(e.Graphics)))
+                                                                    End Using
+                                                                End Sub
         AddHandler document.PrintPage, counter
         ' Print Preview until the pages are raised; gives the number of pages the preview shows.
         Dim previewPages As Func(Of Integer) = Function()
@@ -191,6 +203,10 @@ Public Class MainWindowTests
             Assert.Equal(previewed, previewPages())
             Threading.Thread.Sleep(5000)
             Assert.Empty(Directory.GetFiles(pdfFolder, "*.pdf").Except(printed))
+
+            ' Each page goes on from the line after the last one printed: two full pages and a line take three.
+            Run(Sub() Documents().CodeControl1.TextEditor1.Text = String.Join(vbCrLf, Enumerable.Range(1, 2 * perPage + 1).Select(Function(i) "line " & i)))
+            Assert.Equal(3, previewPages())
         Finally
             RemoveHandler document.PrintPage, counter
         End Try
