@@ -91,11 +91,15 @@ Partial Public Class GroupListViewControl
         ' The separator is hidden on the hovered header. For a 24 px header it runs from 4.8 px
         ' below the top to 8 px above the bottom.
         If Not (mouseover) Then
-            e.Graphics.DrawLine(New Pen(borderHighlightBrush, 1.25F), (e.Bounds.Right - 2), CSng(e.Bounds.Top + (0.2F * e.Bounds.Height)), _
-                             e.Bounds.Right - 2, (e.Bounds.Bottom - e.Bounds.Height \ 3))
+            Using separatorPen As New Pen(borderHighlightBrush, 1.25F)
+                e.Graphics.DrawLine(separatorPen, (e.Bounds.Right - 2), CSng(e.Bounds.Top + (0.2F * e.Bounds.Height)), _
+                                 e.Bounds.Right - 2, (e.Bounds.Bottom - e.Bounds.Height \ 3))
+            End Using
         End If
         'bottom last highlight
-        e.Graphics.DrawLine(New Pen(borderBrush, 2.0F), e.Bounds.Left, (e.Bounds.Bottom - 1), e.Bounds.Right, (e.Bounds.Bottom - 1))
+        Using bottomPen As New Pen(borderBrush, 2.0F)
+            e.Graphics.DrawLine(bottomPen, e.Bounds.Left, (e.Bounds.Bottom - 1), e.Bounds.Right, (e.Bounds.Bottom - 1))
+        End Using
         bgBrush.Dispose()
         borderBrush.Dispose()
         borderHighlightBrush.Dispose()
@@ -156,7 +160,7 @@ Partial Public Class GroupListViewControl
                 e.Graphics.DrawImage(StateImageList.Images(index), rect.Left, rect.Top)
             End If
 
-            e.Graphics.DrawString(myItem.Text, Font, New SolidBrush(SystemColors.MenuText), drawRectangle, stringFormat)
+            e.Graphics.DrawString(myItem.Text, Font, SystemBrushes.MenuText, drawRectangle, stringFormat)
 
 
             ' Drawn after the text so the dotted outline sits on top, inset 1 px inside the row.
