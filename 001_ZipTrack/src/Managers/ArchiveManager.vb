@@ -229,7 +229,6 @@ Namespace Managers
       )
 
       Try
-        Dim dt As DataTable
         Dim sql As New StringBuilder
         sql.Append("DELETE FROM [Archives] WHERE ")
         sql.Append(" [ArchiveID]=" + ArchiveID.ToString)
