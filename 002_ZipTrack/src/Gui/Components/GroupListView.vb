@@ -86,6 +86,7 @@ Partial Public Class GroupListViewControl
         Dim borderHighlightBrush As Brush = New SolidBrush(SystemColors.Highlight)
         borderBrush = New SolidBrush(borderDarkColor)
         If (mouseover) Then
+            borderBrush.Dispose()
             borderBrush = New SolidBrush(borderHighlightColor)
         End If
         ' The separator is hidden on the hovered header. For a 24 px header it runs from 4.8 px
