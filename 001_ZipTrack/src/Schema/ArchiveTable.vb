@@ -37,23 +37,17 @@ Public Class ArchiveTable
     ''' </summary>
     Friend Sub New(ByVal table As System.Data.DataTable)
         MyBase.New(table.TableName)
-        Dim flag As Boolean = Not (table.CaseSensitive = table.DataSet.CaseSensitive)
-
-        If flag Then
+        If table.CaseSensitive <> table.DataSet.CaseSensitive Then
             Me.CaseSensitive = table.CaseSensitive
         End If
 
         ' Locales are compared by culture name, so two CultureInfo objects for the same culture
         ' count as equal.
-        flag = (table.Locale.ToString() <> table.DataSet.Locale.ToString())
-
-        If flag Then
+        If table.Locale.ToString() <> table.DataSet.Locale.ToString() Then
             Me.Locale = table.Locale
         End If
 
-        flag = (table.Namespace <> table.DataSet.Namespace)
-
-        If flag Then
+        If table.Namespace <> table.DataSet.Namespace Then
             Me.Namespace = table.Namespace
         End If
 
@@ -148,9 +142,9 @@ Public Class ArchiveTable
     ''' name to the columns the clone actually holds.
     ''' </summary>
     Public Overrides Function Clone() As System.Data.DataTable
-        Dim a As ArchiveTable = CType(MyBase.Clone, ArchiveTable)
-        a.InitVars()
-        Return a
+        Dim dt As ArchiveTable = CType(MyBase.Clone, ArchiveTable)
+        dt.InitVars()
+        Return dt
     End Function
 
     Protected Overrides Function CreateInstance() As System.Data.DataTable

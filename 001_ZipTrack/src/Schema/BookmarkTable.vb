@@ -159,21 +159,15 @@ Public Class BookmarkTable
     ''' </summary>
     Friend Sub New(ByVal table As System.Data.DataTable)
         MyBase.New(table.TableName)
-        Dim flag As Boolean = Not (table.CaseSensitive = table.DataSet.CaseSensitive)
-
-        If flag Then
+        If table.CaseSensitive <> table.DataSet.CaseSensitive Then
             Me.CaseSensitive = table.CaseSensitive
         End If
 
-        flag = (table.Locale.ToString() <> table.DataSet.Locale.ToString())
-
-        If flag Then
+        If table.Locale.ToString() <> table.DataSet.Locale.ToString() Then
             Me.Locale = table.Locale
         End If
 
-        flag = (table.Namespace <> table.DataSet.Namespace)
-
-        If flag Then
+        If table.Namespace <> table.DataSet.Namespace Then
             Me.Namespace = table.Namespace
         End If
 
@@ -254,9 +248,9 @@ Public Class BookmarkTable
     ''' InitVars rebinds the fields by name so the clone's accessors use the clone's own columns.
     ''' </summary>
     Public Overrides Function Clone() As System.Data.DataTable
-        Dim a As BookmarkTable = CType(MyBase.Clone, BookmarkTable)
-        a.InitVars()
-        Return a
+        Dim dt As BookmarkTable = CType(MyBase.Clone, BookmarkTable)
+        dt.InitVars()
+        Return dt
     End Function
 
     Protected Overrides Function CreateInstance() As System.Data.DataTable
