@@ -97,19 +97,11 @@ Namespace EventArgs
         ''' or below, gives ArchiveIDColumn &amp; "&gt;0", matching every row with a positive ID.
         ''' </summary>
         Private Sub InitializeFilter()
-            Dim i As Integer
             If IsNothing(m_Archive) OrElse (m_Archive.ArchiveID <= 0) Then
-                i = 0
+                m_Filter = Columns.Archive.ArchiveIDColumn & ">0"
             Else
-                i = 1
+                m_Filter = Columns.Archive.ArchiveIDColumn & "=" & m_Archive.ArchiveID.ToString()
             End If
-            ' i is 1 only for a loaded archive with a positive ID.
-            Select Case i
-                Case 1
-                    m_Filter = Columns.Archive.ArchiveIDColumn & "=" & m_Archive.ArchiveID.ToString()
-                Case Else
-                    m_Filter = Columns.Archive.ArchiveIDColumn & ">0"
-            End Select
         End Sub
 
 #End Region
@@ -197,18 +189,11 @@ Namespace EventArgs
         ''' "&gt;0".
         ''' </summary>
         Private Sub InitializeFilter()
-            Dim i As Integer
             If IsNothing(m_Bookmark) OrElse (m_Bookmark.BookmarkID <= 0) Then
-                i = 0
+                m_Filter = Columns.Bookmark.BookmarkIDColumn & ">0"
             Else
-                i = 1
+                m_Filter = Columns.Bookmark.BookmarkIDColumn & "=" & m_Bookmark.BookmarkID.ToString()
             End If
-            Select Case i
-                Case 1
-                    m_Filter = Columns.Bookmark.BookmarkIDColumn & "=" & m_Bookmark.BookmarkID.ToString()
-                Case Else
-                    m_Filter = Columns.Bookmark.BookmarkIDColumn & ">0"
-            End Select
         End Sub
 
 #End Region
@@ -296,18 +281,11 @@ Namespace EventArgs
         ''' "&gt;0".
         ''' </summary>
         Private Sub InitializeFilter()
-            Dim i As Integer
             If IsNothing(m_Document) OrElse (m_Document.DocumentID <= 0) Then
-                i = 0
+                m_Filter = Columns.Document.DocumentIDColumn & ">0"
             Else
-                i = 1
+                m_Filter = Columns.Document.DocumentIDColumn & "=" & m_Document.DocumentID.ToString()
             End If
-            Select Case i
-                Case 1
-                    m_Filter = Columns.Document.DocumentIDColumn & "=" & m_Document.DocumentID.ToString()
-                Case Else
-                    m_Filter = Columns.Document.DocumentIDColumn & ">0"
-            End Select
         End Sub
 
 #End Region
@@ -395,18 +373,11 @@ Namespace EventArgs
         ''' "&gt;0".
         ''' </summary>
         Private Sub InitializeFilter()
-            Dim i As Integer
             If IsNothing(m_Website) OrElse (m_Website.WebsiteID <= 0) Then
-                i = 0
+                m_Filter = Columns.Website.WebsiteIDColumn & ">0"
             Else
-                i = 1
+                m_Filter = Columns.Website.WebsiteIDColumn & "=" & m_Website.WebsiteID.ToString()
             End If
-            Select Case i
-                Case 1
-                    m_Filter = Columns.Website.WebsiteIDColumn & "=" & m_Website.WebsiteID.ToString()
-                Case Else
-                    m_Filter = Columns.Website.WebsiteIDColumn & ">0"
-            End Select
         End Sub
 
 #End Region
