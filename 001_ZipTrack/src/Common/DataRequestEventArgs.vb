@@ -19,11 +19,11 @@ Namespace Common
 #Region " Constructors "
 
         ''' <summary>
-        ''' RequestIndentity marks an insert whose new identity should be returned in Data.
+        ''' RequestIdentity marks an insert whose new identity should be returned in Data.
         ''' </summary>
-        Public Sub New(ByVal sql As String, Optional ByVal RequestIndentity As Boolean = False)
+        Public Sub New(ByVal sql As String, Optional ByVal RequestIdentity As Boolean = False)
             m_Request = sql
-            m_RequestID = RequestIndentity
+            m_RequestID = RequestIdentity
             m_Result = DataLayerResult.None
         End Sub
 
@@ -37,7 +37,7 @@ Namespace Common
             End Get
         End Property
 
-        Public ReadOnly Property IsIndentity() As Boolean
+        Public ReadOnly Property IsIdentity() As Boolean
             Get
                 Return m_RequestID
             End Get

@@ -56,8 +56,8 @@ Namespace Common
         Private _property As String = String.Empty
         Private _direction As ListSortDirection
 
-        Public Sub New(ByVal PropertyName As PropertyDescriptor, ByVal direction As ListSortDirection)
-            _property = PropertyName.Name
+        Public Sub New(ByVal propDescriptor As PropertyDescriptor, ByVal direction As ListSortDirection)
+            _property = propDescriptor.Name
             _direction = direction
         End Sub
 

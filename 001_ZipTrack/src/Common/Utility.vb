@@ -11,7 +11,7 @@ Namespace Common
             If Convert.IsDBNull(o) Then IsN = True
             If Not IsNumeric(o) Then IsN = True
             If IsN Then
-                Return CDbl(0)
+                Return 0
             Else
                 Return Convert.ToDouble(o)
             End If

@@ -309,8 +309,8 @@ Namespace Managers
         Dim LanguageID As Integer = Utility.NullToZero(dr("LanguageID"))
         Dim Name As String = Utility.NullToString(dr("Name"))
         Dim Percentage As Integer = Utility.NullToZero(dr("Percentage"))
-        Dim VersionID As Integer = Utility.NullToZero(dr("Version"))
-        documents.Add(New Business.Document(DocumentID, ArchiveID, Comment, Content, ContentTypeID, FileDate, FileSize, LanguageID, Name, Percentage, VersionID))
+        Dim Version As Integer = Utility.NullToZero(dr("Version"))
+        documents.Add(New Business.Document(DocumentID, ArchiveID, Comment, Content, ContentTypeID, FileDate, FileSize, LanguageID, Name, Percentage, Version))
       Next
       Return documents
 

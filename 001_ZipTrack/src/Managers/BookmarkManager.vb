@@ -199,8 +199,6 @@ Namespace Managers
 		<DataObjectMethodAttribute(DataObjectMethodType.Insert, True)> _
 		Public Shared Function Insert(ByVal biz As ZipTrack.Models.Bookmark) As Integer
 		
-			Dim result As Integer
-
 			Dim sbSQL As New StringBuilder
 				
 			sbSQL.Append("INSERT INTO [Bookmarks] ( ")
@@ -221,8 +219,7 @@ Namespace Managers
 			sbSQL.Append("'" & biz.WebUrl.ToString.Replace("'", "''") & "'")
 			sbSQL.Append(")")
 			
-			result = CType(DataHandler.Insert(sbSQL.ToString, True), Int32)
-			Return result
+			Return CType(DataHandler.Insert(sbSQL.ToString, True), Int32)
 			
 		End Function
 		

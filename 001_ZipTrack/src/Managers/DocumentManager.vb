@@ -193,7 +193,6 @@ Public NotInheritable Class DocumentManager
 	Public Shared Function Insert(ByVal biz As ZipTrack.Models.Document) As Integer
 		
         Dim sql As New System.Text.StringBuilder
-        Dim id As Integer
 
         sql.Append("INSERT INTO [Documents] ( ")
         sql.Append("[ArchiveID], ")
@@ -228,9 +227,7 @@ Public NotInheritable Class DocumentManager
         sql.Append("'" & biz.Version.ToString & "'")
         sql.Append(")")
 
-        id = Common.DataHandler.Insert(sql.ToString, True)
-
-        Return id
+        Return Common.DataHandler.Insert(sql.ToString, True)
 	End Function
 	
 	<DataObjectMethodAttribute(DataObjectMethodType.Update, True)> _
@@ -285,14 +282,11 @@ Public NotInheritable Class DocumentManager
 		
 		Dim sql As New System.Text.StringBuilder
         Dim dt As DataTable
-        Dim count_value As Integer
 		
 		sql.Append("SELECT * FROM [Documents]")
 		
 		dt = Common.DataHandler.GetDataTable(sql.ToString)
-        count_value = dt.Rows.Count
-
-        Return count_value
+        Return dt.Rows.Count
 	End Function
 
     <DataObjectMethodAttribute(DataObjectMethodType.Select, False)> _

@@ -241,8 +241,7 @@ Namespace Managers
             sql.Append(", ")
             sql.Append("'" + biz.WebsiteUrl.ToString().Replace("'", "''") + "'")
             sql.Append(")")
-            Dim ID As Integer = CType(ZipTrack.Common.DataHandler.Insert(sql.ToString, True), Integer)
-            Return ID
+            Return CType(ZipTrack.Common.DataHandler.Insert(sql.ToString, True), Integer)
         End Function
 
         <DataObjectMethod(DataObjectMethodType.Update, True)> _

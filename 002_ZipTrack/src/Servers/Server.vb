@@ -43,8 +43,8 @@ Friend NotInheritable Class Server
 
     Private Shared Sub OnRequestInsert( _
     ByRef e As Common.DataRequestEventArgs)
-        ' e.IsIndentity decides whether Insert returns the new identity or -1.
-        e.Data = Host.Insert(e.Request, e.IsIndentity)
+        ' e.IsIdentity decides whether Insert returns the new identity or -1.
+        e.Data = Host.Insert(e.Request, e.IsIdentity)
     End Sub
 
     Private Shared Sub OnRequestScalar( _
