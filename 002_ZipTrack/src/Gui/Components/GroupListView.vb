@@ -33,7 +33,7 @@ Partial Public Class GroupListViewControl
     ''' </summary>
     Private Function FindItem(ByVal uniqueName As String) As GroupListViewItem
         For Each item As ListViewItem In Me.Items
-            If item.[GetType]() Is GetType(GroupListViewItem) Then
+            If item.GetType() Is GetType(GroupListViewItem) Then
                 Dim gi As GroupListViewItem = DirectCast(item, GroupListViewItem)
                 If gi.Name = uniqueName Then
                     Return gi
@@ -50,10 +50,8 @@ Partial Public Class GroupListViewControl
         Dim borderBrush As Brush
         Dim bgColor As Color = Color.White
         Dim bgHighlightColor As Color = SystemColors.ButtonHighlight
-        Dim borderLightColor As Color = Color.LightGreen
         Dim borderDarkColor As Color = SystemColors.InactiveBorder
         Dim borderHighlightColor As Color = Color.FromArgb(227, 145, 79)
-        Dim textColor As Color = SystemColors.Highlight
         Dim headerBounds As RectangleF = RectangleF.Empty
         ' The mouse position is read at paint time, so the hover look changes only when the header
         ' is repainted.
@@ -70,17 +68,14 @@ Partial Public Class GroupListViewControl
             Case HorizontalAlignment.Left
                 ' Text starts 4 px inside the left edge and is centred vertically; for a 24 px
                 ' header and 14 px text the top offset is 5.
-                headerBounds = New RectangleF(4 + e.Bounds.Left, CSng(e.Bounds.Height - sizeF.Height) / 2, CSng(sizeF.Width), CSng(sizeF.Height))
-                Exit Select
+                headerBounds = New RectangleF(4 + e.Bounds.Left, (e.Bounds.Height - sizeF.Height) / 2, sizeF.Width, sizeF.Height)
             Case HorizontalAlignment.Center
                 ' For a 100 px column and 60 px text, the text starts 20 px from the left edge.
-                headerBounds = New RectangleF(CSng(e.Bounds.Width - sizeF.Width) / 2 + e.Bounds.Left, CSng(e.Bounds.Height - sizeF.Height) / 2, CSng(sizeF.Width), CSng(sizeF.Height))
-                Exit Select
+                headerBounds = New RectangleF((e.Bounds.Width - sizeF.Width) / 2 + e.Bounds.Left, (e.Bounds.Height - sizeF.Height) / 2, sizeF.Width, sizeF.Height)
             Case HorizontalAlignment.Right
                 ' Text ends 4 px inside the right edge, as Left starts 4 px inside the left one.
-                headerBounds = New RectangleF(e.Bounds.Width - CSng(sizeF.Width) - 4 + e.Bounds.Left, _
-                                              CSng(e.Bounds.Height - sizeF.Height) / 2, CSng(sizeF.Width), CSng(sizeF.Height))
-                Exit Select
+                headerBounds = New RectangleF(e.Bounds.Width - sizeF.Width - 4 + e.Bounds.Left, _
+                                              (e.Bounds.Height - sizeF.Height) / 2, sizeF.Width, sizeF.Height)
         End Select
         e.Graphics.DrawString(e.Header.Text, Font, System.Drawing.Brushes.Black, headerBounds)
         Dim borderHighlightBrush As Brush = New SolidBrush(SystemColors.Highlight)
@@ -123,8 +118,8 @@ Partial Public Class GroupListViewControl
             ' highlight for the row under the mouse.
             If (myItem.Focused) Then
                 Dim focusPen As Pen = New Pen(Color.FromArgb(255, 171, 63), 1.0F)
-                Dim focusBackgroundBrush As Brush = New LinearGradientBrush(New RectangleF(0, myItem.Bounds.Y, ClientRectangle.Width - 1I, myItem.Bounds.Height + 3I), BackColor, Color.FromArgb(255, 171, 63), 90.0F)
-                Dim itemPath As GraphicsPath = DrawingUtils.GetRoundedRectangle(New RectangleF(0, myItem.Bounds.Y, ClientRectangle.Width - 1I, myItem.Bounds.Height - 1I), 1.5F)
+                Dim focusBackgroundBrush As Brush = New LinearGradientBrush(New RectangleF(0, myItem.Bounds.Y, ClientRectangle.Width - 1, myItem.Bounds.Height + 3), BackColor, Color.FromArgb(255, 171, 63), 90.0F)
+                Dim itemPath As GraphicsPath = DrawingUtils.GetRoundedRectangle(New RectangleF(0, myItem.Bounds.Y, ClientRectangle.Width - 1, myItem.Bounds.Height - 1), 1.5F)
 
                 e.Graphics.InterpolationMode = InterpolationMode.HighQualityBicubic
                 e.Graphics.SmoothingMode = SmoothingMode.HighQuality
@@ -182,7 +177,7 @@ Partial Public Class GroupListViewControl
         MyBase.OnMouseLeave(e)
         ' Clears the hover row so no highlight is left behind once the mouse is outside the
         ' control.
-        If (Not (m_mouseOverItem) Is Nothing) Then
+        If m_mouseOverItem IsNot Nothing Then
             m_mouseOverItem.Focused = False
             Me.Invalidate(New Rectangle(Me.ClientRectangle.Left, m_mouseOverItem.Bounds.Y, Me.ClientRectangle.Width, m_mouseOverItem.Bounds.Height))
             m_mouseOverItem = Nothing
@@ -195,7 +190,7 @@ Partial Public Class GroupListViewControl
         Dim hit As ListViewItem = GetItemAt(e.X, e.Y)
 
         ' Over empty space the last hovered row stays highlighted until the mouse leaves.
-        If (Not (hit) Is Nothing AndAlso hit.[GetType]() Is GetType(GroupListViewItem)) Then
+        If hit IsNot Nothing AndAlso hit.GetType() Is GetType(GroupListViewItem) Then
             Dim myItem As GroupListViewItem = CType(hit, GroupListViewItem)
             If (m_mouseOverItem Is Nothing) Then
                 m_mouseOverItem = myItem
