@@ -89,7 +89,7 @@ Public Class BookmarkGrid
         e.Cancel = True
     End Sub
 
-    Private Sub BookmarksGrid1_CellFormatting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
+    Private Sub BookmarkGrid_CellFormatting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
         Dim ColIndex As ColumnIndexType = e.ColumnIndex
         Select Case ColIndex
             Case ColumnIndexType.NotesColumn
@@ -101,19 +101,19 @@ Public Class BookmarkGrid
         End Select
     End Sub
 
-    Private Sub BookmarksGrid1_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CurrentCellChanged
+    Private Sub BookmarkGrid_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CurrentCellChanged
         Call ChangeCurrentCell()
     End Sub
 
-    Private Sub BookmarksGrid1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
+    Private Sub BookmarkGrid_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         Edit()
     End Sub
 
-    Private Sub BookmarksGrid1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Me.CellContentClick
+    Private Sub BookmarkGrid_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Me.CellContentClick
 
     End Sub
 
-    Private Sub BookmarksGrid1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub BookmarkGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If (e.KeyCode = Windows.Forms.Keys.Enter) Then
             Call ShowBookmarkFormFromDataGrid()
         ElseIf (e.KeyCode = Windows.Forms.Keys.Delete) Then
@@ -133,7 +133,7 @@ Public Class BookmarkGrid
         End If
     End Sub
 
-    Private Sub BookmarksGrid1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
+    Private Sub BookmarkGrid_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         If e.Data.GetDataPresent(DataFormats.Text) = True Then
             ' DragOver runs after this and narrows the effect to URL or file-name data.
             e.Effect = DragDropEffects.All
@@ -142,20 +142,20 @@ Public Class BookmarkGrid
         End If
     End Sub
 
-    Private Sub BookmarksGrid1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub BookmarkGrid_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         ' Browsers put the link on the clipboard as a MemoryStream of single-byte text, which is
         ' decoded here as ASCII.
         If e.Data.GetDataPresent("UniformResourceLocator", False) = True Then
-            Dim f As Object = (e.Data.GetData("UniformResourceLocator"))
+            Dim f As Object = e.Data.GetData("UniformResourceLocator")
             Dim objMS As System.IO.MemoryStream
             objMS = TryCast(f, System.IO.MemoryStream)
-            Dim bytDate() As Byte
-            bytDate = objMS.ToArray
+            Dim bytData() As Byte
+            bytData = objMS.ToArray
 
             Dim Encode As System.Text.Encoding
             Encode = System.Text.Encoding.ASCII
             Dim WebUrl As String
-            WebUrl = Encode.GetString(bytDate)
+            WebUrl = Encode.GetString(bytData)
             CreateNew(WebUrl)
 
 
@@ -163,7 +163,7 @@ Public Class BookmarkGrid
         End If
     End Sub
 
-    Private Sub TextBox1_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
+    Private Sub BookmarkGrid_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragOver
         If e.Data.GetDataPresent("UniformResourceLocator", False) = True OrElse e.Data.GetDataPresent("FileNameW", False) = True Then
             e.Effect = DragDropEffects.Copy
         Else
@@ -185,11 +185,11 @@ Public Class BookmarkGrid
         End Try
     End Sub
 
-    Public Sub FormatDate(ByVal cell As DataGridViewCellFormattingEventArgs)
+    Public Sub FormatDate(ByVal e As DataGridViewCellFormattingEventArgs)
         ' Setting FormattingApplied means the column style's "ddd M/dd" format is never used. The
         ' value shows in the current culture's short date pattern instead.
-        cell.Value = String.Format("{0:d}", Convert.ToDateTime(cell.Value))
-        cell.FormattingApplied = True
+        e.Value = String.Format("{0:d}", Convert.ToDateTime(e.Value))
+        e.FormattingApplied = True
     End Sub
 
     Public Sub ChangeCurrentRow(ByVal BookmarkID As Integer)
@@ -291,11 +291,11 @@ Public Class BookmarkGrid
     End Sub
 
     Public Sub Edit()
-        Dim h As Integer
-        h = GetSelectedBookmarkID()
+        Dim BookmarkID As Integer
+        BookmarkID = GetSelectedBookmarkID()
 
-        If h <= 0 Then Return
-        Dim bm As Business.Bookmark = Managers.BookmarkManager.GetByPrimaryKey(h)
+        If BookmarkID <= 0 Then Return
+        Dim bm As Business.Bookmark = Managers.BookmarkManager.GetByPrimaryKey(BookmarkID)
         If IsNothing(bm) Then Exit Sub
 
         Dim f As FrmBookmark
@@ -322,10 +322,10 @@ Public Class BookmarkGrid
         f.Dispose()
     End Sub
     Public Sub Open()
-        Dim h As Integer
-        h = GetSelectedBookmarkID()
-        If h <= 0 Then Return
-        Dim bm As Business.Bookmark = Managers.BookmarkManager.GetByPrimaryKey(h)
+        Dim BookmarkID As Integer
+        BookmarkID = GetSelectedBookmarkID()
+        If BookmarkID <= 0 Then Return
+        Dim bm As Business.Bookmark = Managers.BookmarkManager.GetByPrimaryKey(BookmarkID)
         ' An empty URL is skipped. Otherwise the shell opens it with its default handler.
         If bm.WebUrl.Length <= 0 Then Exit Sub
         System.Diagnostics.Process.Start(bm.WebUrl)

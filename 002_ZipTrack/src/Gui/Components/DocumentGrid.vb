@@ -74,13 +74,13 @@ Public Class DocumentGrid
             End If
             ' While DataSource is being assigned, the field still holds the previous table, so
             ' handlers fired by that assignment see the old one.
-            Dim m_Table As Schema.DocumentTable = Managers.DocumentManager.GetDocumentTableWhere(tmpFilter)
-            Me.DataSource = m_Table
-            Me.m_Table = m_Table
+            Dim table As Schema.DocumentTable = Managers.DocumentManager.GetDocumentTableWhere(tmpFilter)
+            Me.DataSource = table
+            Me.m_Table = table
             ' DocumentID becomes the key, so the IDs must be unique. Any exception here is
             ' shown, and the grid stays as far as it got.
             Me.m_Table.PrimaryKey = {Me.m_Table.Columns(ZipTrack.Columns.Document.DocumentID)}
-            RaiseEvent DataTableChanged(Me, m_Table)
+            RaiseEvent DataTableChanged(Me, table)
 
             ' Called directly so the host hears about the first row of the new data.
             Me.ChangeCurrentCell()
@@ -90,9 +90,9 @@ Public Class DocumentGrid
         End Try
     End Sub
 
-    Public Sub Databind(ByVal e As [Common].EventArgs)
+    Public Sub Databind(ByVal e As Common.EventArgs)
         ' Only archive-domain events change the filter. All others are ignored.
-        If Not e.Domain = [Common].Domains.Archives Then
+        If Not e.Domain = Common.Domains.Archives Then
             Exit Sub
         End If
 
@@ -117,7 +117,7 @@ Public Class DocumentGrid
         e.Cancel = True
     End Sub
 
-    Private Sub DocumentsGrid1_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
+    Private Sub DocumentGrid_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
         Dim index As ColumnIndexType = CType(e.ColumnIndex, ColumnIndexType)
         Select Case index
             Case ColumnIndexType.CommentColumn
@@ -137,15 +137,15 @@ Public Class DocumentGrid
 
         End Select
     End Sub
-    Private Sub DocumentsGrid1_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CurrentCellChanged
+    Private Sub DocumentGrid_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.CurrentCellChanged
         Me.ChangeCurrentCell()
     End Sub
-    Private Sub DocumentsGrid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
+    Private Sub DocumentGrid_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         Me.ShowDocumentFormFromDataGrid()
     End Sub
-    Private Sub DocumentsGrid1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Me.CellContentClick
+    Private Sub DocumentGrid_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Me.CellContentClick
     End Sub
-    Private Sub DocumentsGrid1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub DocumentGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             Me.ShowDocumentFormFromDataGrid()
         ElseIf e.KeyCode = Keys.Delete Then
@@ -162,7 +162,7 @@ Public Class DocumentGrid
             End If
         End If
     End Sub
-    Private Sub DocumentsGrid1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
+    Private Sub DocumentGrid_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
         ' Only text drags are accepted. Anything else shows the no-drop cursor.
         If e.Data.GetDataPresent(DataFormats.Text) Then
             e.Effect = DragDropEffects.All
@@ -171,7 +171,7 @@ Public Class DocumentGrid
             e.Effect = DragDropEffects.None
         End If
     End Sub
-    Private Sub DocumentsGrid1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub DocumentGrid_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         If e.Data.GetDataPresent(DataFormats.Text) Then
             Dim str As String = CType(e.Data.GetData("Text"), String)
             Me.CreateNew(str)
@@ -199,11 +199,11 @@ Public Class DocumentGrid
         End Try
 
     End Sub
-    Public Sub FormatDate(ByVal cell As DataGridViewCellFormattingEventArgs)
+    Public Sub FormatDate(ByVal e As DataGridViewCellFormattingEventArgs)
         ' {0:d} gives the short date pattern of the current thread culture, not the cell style's
         ' provider.
-        cell.Value = String.Format("{0:d}", Convert.ToDateTime(cell.Value))
-        cell.FormattingApplied = True
+        e.Value = String.Format("{0:d}", Convert.ToDateTime(e.Value))
+        e.FormattingApplied = True
     End Sub
 #End Region
 
