@@ -19,9 +19,9 @@ Friend NotInheritable Class ArchiveFactory
     End If
 
     Try
-      Dim dig As New Gui.Components.FileFolderDialog
+      Dim dlg As New Gui.Components.FileFolderDialog
 
-      With dig
+      With dlg
         .Dialog.Title = "Browse file directory"
         .Dialog.Filter = "All Files (*.zip)|*.zip"
         .Dialog.Multiselect = False
@@ -57,7 +57,7 @@ Friend NotInheritable Class ArchiveFactory
           newArchive.ArchiveID = Managers.ArchiveManager.Insert(newArchive)
         End If
       End With
-      dig.Dispose()
+      dlg.Dispose()
 
       Return (True)
     Catch ex As Exception
@@ -130,7 +130,6 @@ Friend NotInheritable Class ArchiveFactory
               Using sr As New IO.StreamReader(archiveZip.GetInputStream(ent))
                 ' Single quotes are stored as right single quotation marks.
                 content = Replace(sr.ReadToEnd, "'", "’")
-                content = String.Format("{0}", content)
               End Using
           End Select
 

@@ -6,7 +6,7 @@ Friend NotInheritable Class IndexFactory
     ''' </summary>
     Public Shared Function GetIndex(ByVal WebsiteID As Integer) As Integer
 
-        Dim iFind As WebsiteType, index As Integer = 0
+        Dim index As Integer = 0
 
         Select Case WebsiteID
             Case WebsiteType.AdobeDeveloperConnection

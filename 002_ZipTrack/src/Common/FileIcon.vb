@@ -143,7 +143,7 @@ Namespace Common
                 ' combine to &H827.
                 Dim flags As UInteger = SHGFI_ICON Or SHGFI_SMALLICON Or SHGFI_USEFILEATTRIBUTES
                 Dim attr As UInteger = FILE_ATTRIBUTE_ARCHIVE Or FILE_ATTRIBUTE_COMPRESSED Or FILE_ATTRIBUTE_HIDDEN Or FILE_ATTRIBUTE_READONLY Or FILE_ATTRIBUTE_SYSTEM
-                Dim h As IntPtr = Win32.SHGetFileInfo(fileName, attr, shinfo, CUInt(Marshal.SizeOf(shinfo)), flags)
+                Win32.SHGetFileInfo(fileName, attr, shinfo, CUInt(Marshal.SizeOf(shinfo)), flags)
                 ' The clone is returned instead of the FromHandle wrapper because the shell handle
                 ' is destroyed on the next line. The clone must come before DestroyIcon.
                 Dim ico As Icon = DirectCast(Icon.FromHandle(shinfo.hIcon).Clone(), Icon)
@@ -161,7 +161,7 @@ Namespace Common
                 Dim shinfo As New SHFILEINFO
                 Dim flags As UInteger = SHGFI_ICON Or SHGFI_LARGEICON Or SHGFI_USEFILEATTRIBUTES
                 Dim attr As UInteger = FILE_ATTRIBUTE_ARCHIVE Or FILE_ATTRIBUTE_COMPRESSED Or FILE_ATTRIBUTE_HIDDEN Or FILE_ATTRIBUTE_READONLY Or FILE_ATTRIBUTE_SYSTEM
-                Dim h As IntPtr = Win32.SHGetFileInfo(fileName, attr, shinfo, CUInt(Marshal.SizeOf(shinfo)), flags)
+                Win32.SHGetFileInfo(fileName, attr, shinfo, CUInt(Marshal.SizeOf(shinfo)), flags)
                 Dim ico As Icon = DirectCast(Icon.FromHandle(shinfo.hIcon).Clone(), Icon)
                 Win32.DestroyIcon(shinfo.hIcon)
                 Return ico
@@ -180,7 +180,7 @@ Namespace Common
                 Win32.SHGetFileInfo(Extension, FILE_ATTRIBUTE_NORMAL, shinfo, CUInt(Marshal.SizeOf(shinfo)), SHGFI_TYPENAME Or SHGFI_USEFILEATTRIBUTES)
 
                 If Not String.IsNullOrEmpty(shinfo.szTypeName) Then
-                    fileType = Convert.ToString(shinfo.szTypeName.Trim())
+                    fileType = shinfo.szTypeName.Trim()
                 Else
                     fileType = "<no file association>"
                 End If

@@ -74,7 +74,7 @@ Namespace Servers
 
 #End Region
 
-#Region "Peforms & Saves Modifications"
+#Region "Performs & Saves Modifications"
 
         ''' <summary>
         ''' Returns the row count from ExecuteNonQuery.
@@ -160,9 +160,7 @@ Namespace Servers
 		Public Shared Function GetDataTable(ByVal sql As String) As DataTable
 			' Keeps only the first result table; a statement with no result set leaves Tables
 			' empty and Tables(0) throws.
-			Dim dt As DataTable = GetDataSet(sql).Tables(0)
-
-			Return dt
+			Return GetDataSet(sql).Tables(0)
 		End Function
 
 		Public Shared Function GetDataRow(ByVal sql As String) As DataRow

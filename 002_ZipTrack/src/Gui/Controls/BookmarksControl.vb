@@ -34,11 +34,11 @@ Public Class BookmarksControl
     Private Sub OnBookmarkChanged(ByVal sender As Object, ByVal e As EventArgs.BookmarkEventArgs)
         Dim url As String = "about:blank"
         If Not IsNothing(e) Then
-            url = CType(e.Bookmark, Models.Bookmark).WebUrl
+            url = e.Bookmark.WebUrl
         End If
 
         WebControl1.Navigate(url)
-        txtNote.Text = If(IsNothing(e), String.Empty, CType(e.Bookmark, Models.Bookmark).Notes)
+        txtNote.Text = If(IsNothing(e), String.Empty, e.Bookmark.Notes)
         ' Switches back to the Content tab so the newly loaded page shows even when Notes was
         ' open.
         TabStrip1.SelectedItem = tabContent

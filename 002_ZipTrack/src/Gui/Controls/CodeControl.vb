@@ -22,7 +22,7 @@ Friend Class CodeControl
     Private myReader As StringReader
 
 
-    Private Sub FrmCode_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub CodeControl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             PrintDialog1.AllowSomePages = True
         Catch ex As Exception
@@ -163,11 +163,9 @@ Friend Class CodeControl
         Try
             PrintDialog1.Document = Me.ThePrintDocument
 
-            Dim strText As String = TextEditor1.Text
-
             ' A new reader restarts at the first line; one drained by an earlier print or preview
             ' would yield no lines.
-            myReader = New StringReader(strText)
+            myReader = New StringReader(TextEditor1.Text)
 
             If PrintDialog1.ShowDialog() = DialogResult.OK Then
                 ThePrintDocument.Print()
@@ -180,9 +178,8 @@ Friend Class CodeControl
 
     Public Sub PrintPreview() Implements IControl.PrintPreview
         Try
-            Dim strText As String = TextEditor1.Text
             ' Preview also raises PrintPage, so it needs its own fresh reader just like Print.
-            myReader = New StringReader(strText)
+            myReader = New StringReader(TextEditor1.Text)
             PrintPreviewDialog1.UseAntiAlias = True
             ' Mono's preview prints to the printer with a controller that the print dialog left on
             ' the document, so the preview starts from a plain one; and it leaves its own on the

@@ -100,7 +100,6 @@ Public Class FrmOpen
 
     Private Sub Scan()
 
-        Dim websiteID As Integer = -1
         Dim archiveCount As Integer = 0
 
         Try

@@ -166,7 +166,7 @@ Public Class FrmSearch
 
         oDocuments = oArchive.Documents
         oCount = oDocuments.Count
-        ' As at 442, the bar value runs from 0 to count-1 for each document.
+        ' As in btnFind_Click, the bar value runs from 0 to count-1 for each document.
         Dim index As Integer = -1
         ReportProgress(oCount, oArchive)
 
