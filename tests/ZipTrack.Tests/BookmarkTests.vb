@@ -15,7 +15,7 @@ Public Class BookmarkTests
     End Function
 
     <Fact>
-    Public Sub G12_CreateBookmarkFromTheArchiveListOrAUrlDrop()
+    Public Sub CreateBookmarkFromTheArchiveListOrAUrlDrop()
         Dim main As FrmMain = TestHost.Main()
         Dim a As Business.Archive = StoreArchive(12, MakeZip("marked", {"a.vb", "x", ""}))
         OpenArchive(a)
@@ -43,7 +43,7 @@ Public Class BookmarkTests
     End Sub
 
     <Fact>
-    Public Sub G13_SelectShowsNotesDoubleClickEditsDeleteKeyDeletes()
+    Public Sub SelectShowsNotesDoubleClickEditsDeleteKeyDeletes()
         TestHost.Main()
         Dim a As Business.Archive = StoreArchive(13, MakeZip("marks", {"a.vb", "x", ""}))
         For Each n As String In {"first", "second"}

@@ -51,7 +51,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D1_RecordsComeBackWithEveryColumnInEachForm()
+    Public Sub RecordsComeBackWithEveryColumnInEachForm()
         Dim site As Website = NewWebsite()
         Dim a As Archive = NewArchive(site, "one", Stamp)
         Dim b As Bookmark = NewBookmark(a, "mark", Stamp)
@@ -98,7 +98,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D2_InsertReturnsTheNewKeyAndUpdateChangesEveryColumn()
+    Public Sub InsertReturnsTheNewKeyAndUpdateChangesEveryColumn()
         Dim site As Website = NewWebsite()
         Dim first As Archive = NewArchive(site, "first", Stamp)
         Dim second As Archive = NewArchive(site, "second", Stamp)
@@ -135,7 +135,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D3_DeleteAndDeleteWhereRemoveTheRows()
+    Public Sub DeleteAndDeleteWhereRemoveTheRows()
         Dim site As Website = NewWebsite()
         Dim a As Archive = NewArchive(site, "gone", Stamp)
         Dim kept As Archive = NewArchive(site, "kept", Stamp)
@@ -179,7 +179,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D4_CountAndCountByDateCountRowsDatedInTheRange()
+    Public Sub CountAndCountByDateCountRowsDatedInTheRange()
         Dim websites As Integer = WebsiteManager.Count()
         Dim site As Website = NewWebsite()
         Dim archives As Integer = ArchiveManager.Count()
@@ -202,7 +202,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D5_RelationsGiveTheRelatedRowsInOrderAndBulkChangesReachTheDatabase()
+    Public Sub RelationsGiveTheRelatedRowsInOrderAndBulkChangesReachTheDatabase()
         Dim site As Website = NewWebsite()
         Dim b As Archive = NewArchive(site, "b", Stamp.AddDays(-1))
         Dim a As Archive = NewArchive(site, "a", Stamp)
@@ -248,7 +248,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D6_EventArgsGiveDomainTextAndRowFilter()
+    Public Sub EventArgsGiveDomainTextAndRowFilter()
         Dim a As Archive = NewArchive(NewWebsite(), "filtered", Stamp)
         Dim byId As New ZipTrack.EventArgs.ArchiveEventArgs(a.ArchiveID)
         Assert.Equal("[ArchiveID]=" & a.ArchiveID, byId.Filter)
@@ -266,7 +266,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D7_SortableBindingListSortsByAnyPropertyBothWays()
+    Public Sub SortableBindingListSortsByAnyPropertyBothWays()
         Dim list As New SortableBindingList(Of Archive)
         For Each n As String In {"b", "c", "a"}
             list.Add(New Archive With {.Name = n, .FileSize = Asc(n)})
@@ -295,7 +295,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D8_EachRequestIsRaisedAsItsEventAndTheHostAnswers()
+    Public Sub EachRequestIsRaisedAsItsEventAndTheHostAnswers()
         ' Requests of this thread only: the window's grids ask for rows while they paint.
         Dim raised As New List(Of String)
         Dim tester As Threading.Thread = Threading.Thread.CurrentThread
@@ -311,12 +311,12 @@ Public Class DataLayerTests
         AddHandler DataHandler.RequestDataRow, onRow
         AddHandler DataHandler.RequestScalar, onScalar
         Try
-            Dim id As Long = DataHandler.Insert("INSERT INTO [Websites] ([Name]) VALUES ('D8')", True)
+            Dim id As Long = DataHandler.Insert("INSERT INTO [Websites] ([Name]) VALUES ('Raised')", True)
             Assert.True(id > 0)
             Assert.Equal(1, DataHandler.Update("UPDATE [Websites] SET [UserName]='u' WHERE [WebsiteID]=" & id))
             Assert.Equal("u", DataHandler.GetDataRow("SELECT * FROM [Websites] WHERE [WebsiteID]=" & id)("UserName"))
-            Assert.Equal(1L, CLng(DataHandler.GetScalar("SELECT COUNT(*) FROM [Websites] WHERE [Name]='D8'")))
-            Assert.Equal("D8", DataHandler.GetDataTable("SELECT [Name] FROM [Websites] WHERE [WebsiteID]=" & id).Rows(0)(0))
+            Assert.Equal(1L, CLng(DataHandler.GetScalar("SELECT COUNT(*) FROM [Websites] WHERE [Name]='Raised'")))
+            Assert.Equal("Raised", DataHandler.GetDataTable("SELECT [Name] FROM [Websites] WHERE [WebsiteID]=" & id).Rows(0)(0))
             Assert.Equal({"insert", "update", "row", "scalar", "dataset"}, raised)
         Finally
             RemoveHandler DataHandler.RequestUpdate, onUpdate
@@ -328,7 +328,7 @@ Public Class DataLayerTests
     End Sub
 
     <Fact>
-    Public Sub D8_CancelledOrUnansweredRequestsAndMissingKeys()
+    Public Sub CancelledOrUnansweredRequestsAndMissingKeys()
         Dim cancel As DataRequestEventHandler = Sub(ByRef e As DataRequestEventArgs) e.Cancel = True
         AddHandler DataHandler.RequestUpdate, cancel
         AddHandler DataHandler.RequestInsert, cancel

@@ -1,7 +1,7 @@
 Public Class ExitTests
 
     <Fact>
-    Public Sub G16_FileExitClosesTheProgram()
+    Public Sub FileExitClosesTheProgram()
         Dim main As FrmMain = TestHost.Main()
         Post(Sub() main.miExit.PerformClick())
         Assert.True(TestHost.Ended(), "Program.Main did not return")

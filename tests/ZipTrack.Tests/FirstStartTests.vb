@@ -8,7 +8,7 @@ Imports ZipTrack.Gui.Controls
 Public Class FirstStartTests
 
     <Fact>
-    Public Sub G1_MainWindowOpensWithWebsitesAndBothPagesLoaded()
+    Public Sub MainWindowOpensWithWebsitesAndBothPagesLoaded()
         Dim main As FrmMain = TestHost.Main()
         Run(Sub()
                 Assert.EndsWith(" v" & GetType(FrmMain).Assembly.GetName().Version.ToString, main.Text)
@@ -29,7 +29,7 @@ Public Class FirstStartTests
     End Sub
 
     <Fact>
-    Public Sub G3_NewArchiveBeforeAWebsiteIsChosenAsksForOne()
+    Public Sub NewArchiveBeforeAWebsiteIsChosenAsksForOne()
         Dim main As FrmMain = TestHost.Main()
         Dim archives As Integer = Managers.ArchiveManager.Count()
         Assert.Equal("To begin archive indexing, you must select a Website from the list.", AnswerMessage(Sub() main.miNew.PerformClick(), DialogResult.OK))
@@ -37,7 +37,7 @@ Public Class FirstStartTests
     End Sub
 
     <Fact>
-    Public Sub G14_TabsAndViewMenuShowTheNamedPage()
+    Public Sub TabsAndViewMenuShowTheNamedPage()
         Dim main As FrmMain = TestHost.Main()
         Dim tabs As Gui.Controls.CustomTabControl.TabControl = main.TabControl1
         Run(Sub()
@@ -70,7 +70,7 @@ Public Class FirstStartTests
     End Sub
 
     <Fact>
-    Public Sub G15_AboutBoxAndHelp()
+    Public Sub AboutBoxAndHelp()
         Dim main As FrmMain = TestHost.Main()
         Dim started As IAsyncResult = Post(Sub() main.btnAbout.PerformClick())
         Dim about As Gui.Forms.FrmAbout = WaitForForm(Of Gui.Forms.FrmAbout)()

@@ -15,7 +15,7 @@ Public Class MainWindowTests
     End Function
 
     <Fact>
-    Public Sub G2_ChoosingAWebsiteListsItsArchivesInDateGroups()
+    Public Sub ChoosingAWebsiteListsItsArchivesInDateGroups()
         Const WebsiteID As Integer = 2
         Dim main As FrmMain = TestHost.Main()
         For Each a As Tuple(Of String, Date) In {Tuple.Create("today", Date.Now), Tuple.Create("yesterday", Date.Now.AddDays(-1)), Tuple.Create("old", New Date(2001, 2, 3))}
@@ -41,7 +41,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub G3_NewArchiveIsStoredForTheChosenWebsite()
+    Public Sub NewArchiveIsStoredForTheChosenWebsite()
         Const WebsiteID As Integer = 3
         Dim main As FrmMain = TestHost.Main()
         Dim zip As String = MakeZip("added", {"a.vb", "x", ""}, {"b.txt", "y", ""}, {"c.txt", "z", ""})
@@ -58,7 +58,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub G5_OpeningAnArchiveBuildsItsDocumentsAndShowsTheFirst()
+    Public Sub OpeningAnArchiveBuildsItsDocumentsAndShowsTheFirst()
         Dim main As FrmMain = TestHost.Main()
         Dim zip As String = SampleZip()
         Dim a As Business.Archive = StoreArchive(6, zip)
@@ -89,7 +89,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub G6_RowClickEnterAndDoubleClickShowThatDocument()
+    Public Sub RowClickEnterAndDoubleClickShowThatDocument()
         TestHost.Main()
         OpenArchive(StoreArchive(7, SampleZip()))
         Dim grid As DocumentGrid = DocumentGrid()
@@ -113,7 +113,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub G7_CopyPutsTheSelectionOrTheWholeTextOnTheClipboard()
+    Public Sub CopyPutsTheSelectionOrTheWholeTextOnTheClipboard()
         Dim main As FrmMain = TestHost.Main()
         OpenArchive(StoreArchive(8, SampleZip()))
         Dim area As TextBox = Run(Function() Documents().CodeControl1.TextEditor1.ActiveTextAreaControl.TextArea)
@@ -135,7 +135,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub G9_DeleteKeyDeletesTheDocumentAfterYes()
+    Public Sub DeleteKeyDeletesTheDocumentAfterYes()
         TestHost.Main()
         Dim a As Business.Archive = StoreArchive(10, SampleZip())
         OpenArchive(a)
@@ -152,7 +152,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub G8_PrintAndPreviewPageTheViewerText()
+    Public Sub PrintAndPreviewPageTheViewerText()
         Dim main As FrmMain = TestHost.Main()
         Dim lines As String = String.Join(vbCrLf, Enumerable.Range(1, 130).Select(Function(i) "line " & i))
         OpenArchive(StoreArchive(9, MakeZip("print", {"long.txt", lines, ""})))

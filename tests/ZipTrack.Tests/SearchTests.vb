@@ -3,7 +3,7 @@ Imports ZipTrack.Gui.Forms
 Public Class SearchTests
 
     <Fact>
-    Public Sub G10_G11_SearchFindsMatchesAndOpensTheChosenDocument()
+    Public Sub SearchFindsMatchesAndOpensTheChosenDocument()
         Const WebsiteID As Integer = 11
         Dim main As FrmMain = TestHost.Main()
         Dim first As Business.Archive = StoreArchive(WebsiteID, MakeZip("first", {"Other.vb", "nothing here", ""}, {"Hello.vb", "Hello world", ""}))
