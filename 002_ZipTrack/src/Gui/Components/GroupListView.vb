@@ -79,10 +79,10 @@ Partial Public Class GroupListViewControl
         End Select
         e.Graphics.DrawString(e.Header.Text, Font, System.Drawing.Brushes.Black, headerBounds)
         Dim borderHighlightBrush As Brush = New SolidBrush(SystemColors.Highlight)
-        borderBrush = New SolidBrush(borderDarkColor)
         If (mouseover) Then
-            borderBrush.Dispose()
             borderBrush = New SolidBrush(borderHighlightColor)
+        Else
+            borderBrush = New SolidBrush(borderDarkColor)
         End If
         ' The separator is hidden on the hovered header. For a 24 px header it runs from 4.8 px
         ' below the top to 8 px above the bottom.
